@@ -6,10 +6,10 @@ Imports System.Web.Services
 Imports System.Web.Script.Services
 Imports System.Web.Script.Serialization
 
-Imports Cylaza.Sysatro.CAS.Domain
-Imports Cylaza.Sysatro.CAS.Core
-Imports Cylaza.Sysatro.CAS.Core.CylaZaException
-Imports Cylaza.Sysatro.CAS.Core.Logger
+Imports Cylaza.Mediware.CAS.Domain
+Imports Cylaza.Mediware.CAS.Core
+Imports Cylaza.Mediware.CAS.Core.CylaZaException
+Imports Cylaza.Mediware.CAS.Core.Logger
 
 Imports System.Drawing
 Imports System.Drawing.Imaging

@@ -7,8 +7,8 @@ Imports System.Web.UI.WebControls
 Imports System.Web.Script.Serialization
 Imports System.Collections.Generic
 Imports System.Collections.Generic.List(Of System.Object)
-Imports Cylaza.Sysatro.CAS.Domain
-Imports Cylaza.Sysatro.CAS.Core
+Imports Cylaza.Mediware.CAS.Domain
+Imports Cylaza.Mediware.CAS.Core
 Imports System.Web.HttpContext
 Imports System.Web.Services
 Imports System.Data.SqlClient

@@ -10,9 +10,9 @@ Partial Public Class Radiology_ResultEntryForm
     Public Shared Function SaveScanData(paramData As System.Collections.Generic.Dictionary(Of String, String), sdata As String, docode As String, bmcslno As String, bmccnt As String, pdcode As String) As String
         Dim gn As New GenFunction
         Try
-            Dim objBLL As New Datamate.Mediware.CAS.Domain.RadiologyBLL
+            Dim objBLL As New Cylaza.Mediware.CAS.Domain.RadiologyBLL
             Dim dt As DataTable = New DataTable()
-            Dim radresult As New Datamate.Mediware.CAS.Core.RadiologyResultMainDTO
+            Dim radresult As New Cylaza.Mediware.CAS.Core.RadiologyResultMainDTO
 
             If IsNothing(HttpContext.Current.Session("UserCode")) = True Then
                 Return "A"
@@ -84,7 +84,7 @@ Partial Public Class Radiology_ResultEntryForm
                 End If
                 paramData("assigneddrs") = paramData("assigneddrs") & paramData("RadDoCode")
             End If
-            Dim newmain As New Datamate.Mediware.CAS.Core.RadiologyResultMainDTO
+            Dim newmain As New Cylaza.Mediware.CAS.Core.RadiologyResultMainDTO
             newmain = objBLL.SaveResultEntry(radresult, paramData("assigneddrs"), pdcode, bmcslno, bmccnt)
 
             If newmain.ScanNo > 0 Then
@@ -104,8 +104,8 @@ Partial Public Class Radiology_ResultEntryForm
         Try
             Dim strData As New System.Text.StringBuilder
             Dim dt As New DataTable
-            Dim objDocBLL As New Datamate.Mediware.CAS.Domain.DoctorBLL
-            Dim objRadBLL As New Datamate.Mediware.CAS.Domain.RadiologyBLL
+            Dim objDocBLL As New Cylaza.Mediware.CAS.Domain.DoctorBLL
+            Dim objRadBLL As New Cylaza.Mediware.CAS.Domain.RadiologyBLL
             Dim resultDrs As New DataTable
             dt = objRadBLL.GetAssignStudy(bmcslno.Replace("'", "''").Replace(",", "','"), bmccnt.Replace("'", "''").Replace(",", "','"), pdcode.Replace("'", "''").Replace(",", "','"), "")
             resultDrs = objRadBLL.GetScanResultDoctors(bmcslno.Replace("'", "''").Replace(",", "','"), bmccnt.Replace("'", "''").Replace(",", "','"), pdcode.Replace("'", "''").Replace(",", "','"), "")
@@ -161,7 +161,7 @@ Partial Public Class Radiology_ResultEntryForm
         Try
 
             Dim dtResult As New DataTable
-            Dim objBLL As New Datamate.Mediware.CAS.Domain.RadiologyBLL
+            Dim objBLL As New Cylaza.Mediware.CAS.Domain.RadiologyBLL
 
 
             dtResult = objBLL.GetResultEntryDetailsForLinking(Request("ptno"), Session("OutletCode"), Date.Today, Request("BmcSlno"), Request("bmcCnt"), Request("PdCode"))
@@ -192,8 +192,8 @@ Partial Public Class Radiology_ResultEntryForm
         Try
             Dim strData As New System.Text.StringBuilder
             Dim dt As New DataTable
-            Dim objDocBLL As New Datamate.Mediware.CAS.Domain.DoctorBLL
-            Dim objRadBLL As New Datamate.Mediware.CAS.Domain.RadiologyBLL
+            Dim objDocBLL As New Cylaza.Mediware.CAS.Domain.DoctorBLL
+            Dim objRadBLL As New Cylaza.Mediware.CAS.Domain.RadiologyBLL
             Dim dt1 As New DataTable
             Dim whcls As String = ""
             If Val(scanno) > 0 Then
@@ -249,7 +249,7 @@ Partial Public Class Radiology_ResultEntryForm
 
     <WebMethod()> _
     Public Shared Function CheckLock(paramData As System.Collections.Generic.Dictionary(Of String, String)) As String
-        Dim objBLL As New Datamate.Mediware.CAS.Domain.RadiologyBLL
+        Dim objBLL As New Cylaza.Mediware.CAS.Domain.RadiologyBLL
         Dim dt As New DataTable
         Dim rtnValue As String = ""
         Dim gn As New GenFunction
@@ -275,8 +275,8 @@ Partial Public Class Radiology_ResultEntryForm
         Try
             Dim strData As New System.Text.StringBuilder
             Dim dt As New DataTable
-            Dim objDocBLL As New Datamate.Mediware.CAS.Domain.DoctorBLL
-            Dim objRadBLL As New Datamate.Mediware.CAS.Domain.RadiologyBLL
+            Dim objDocBLL As New Cylaza.Mediware.CAS.Domain.DoctorBLL
+            Dim objRadBLL As New Cylaza.Mediware.CAS.Domain.RadiologyBLL
             Dim resultDrs As New DataTable
             Dim logsubDot As String = ""
             Dim cond_date As Date

@@ -1,0 +1,7 @@
+Namespace Cylaza.Mediware.CAS.Domain
+
+    ''' <summary>Doctors; the page only creates it.</summary>
+    Public Class DoctorBLL
+    End Class
+
+End Namespace
