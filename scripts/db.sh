@@ -14,7 +14,7 @@ fi
 if ! mariadb-admin --socket="$run/mysqld.sock" ping >/dev/null 2>&1; then
   chown mysql:mysql "$run"
   mariadbd --user=mysql --datadir="$run/db" --lower-case-table-names=1 --bind-address=127.0.0.1 --port=3406 \
-    --socket="$run/mysqld.sock" --pid-file="$run/mysqld.pid" --log-error="$run/mysqld.log" --skip-log-bin &
+    --socket="$run/mysqld.sock" --pid-file="$run/mysqld.pid" --log-error="$run/mysqld.log" --skip-log-bin >>"$run/mysqld.log" 2>&1 &
   for i in $(seq 60); do mariadb-admin --socket="$run/mysqld.sock" ping >/dev/null 2>&1 && break; sleep 1; done
 fi
 if [ -n "${fresh:-}" ] || [ -n "${RELOAD_DB:-}" ]; then

@@ -15,7 +15,7 @@ grep -qx /bin/false /etc/shells || echo /bin/false >> /etc/shells
 chown -R radftp "$run/ftp"; chmod 755 "$run" "$run/ftp"
 sed "s#@FTP@#$run/ftp#" "$top/scripts/vsftpd.conf" > "$run/vsftpd.conf"
 pkill -f "vsftpd $run/vsftpd.conf" || true
-vsftpd "$run/vsftpd.conf" &
+vsftpd "$run/vsftpd.conf" >/dev/null 2>&1 &
 
 # Mono FastCGI server behind nginx.
 pkill -f "fastcgi-mono-server4.exe.*$top/web" || true
@@ -23,7 +23,7 @@ MONO_IOMAP=all nohup fastcgi-mono-server4 /applications=/:"$top/web" /socket=tcp
   > "$run/fastcgi.log" 2>&1 &
 sed "s#@WEB@#$top/web#; s#@FTP@#$run/ftp#; s#@RUN@#$run#" "$top/scripts/nginx.conf" > "$run/nginx.conf"
 [ -f "$run/nginx.pid" ] && kill "$(cat "$run/nginx.pid")" 2>/dev/null && sleep 1 || true
-nginx -c "$run/nginx.conf"
+nginx -c "$run/nginx.conf" </dev/null >/dev/null 2>&1
 for i in $(seq 90); do
   curl -s -o /dev/null "http://127.0.0.1:8080/Login.aspx?Logout=1" && break; sleep 1
 done

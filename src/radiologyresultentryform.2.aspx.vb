@@ -40,7 +40,7 @@ Partial Class Radiology_ResultEntryForm
             StrBmcSlno = BmcSlno.Trim
             StrBmcCnt = bmccnt.Trim
             StrPDCcode = pdcode.Trim
-            strScanNo = scanNo.Trim
+            strScanNo = Trim(scanNo)
             StrPtNo = ptno.Trim
             strPtName = ""
             interage = ""

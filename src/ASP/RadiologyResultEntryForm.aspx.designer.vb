@@ -442,7 +442,7 @@ Namespace ASP
             __ctrl = New HtmlGenericControl("div")
             Me.lblClinicalInfo = __ctrl
             __ctrl.ID = "lblClinicalInfo"
-            CType(__ctrl, IAttributeAccessor).SetAttribute("style", "width: 90%;font-weight: 100; font-weight: 100; max-width: 90%; overflow: hidden; text-overflow: ellipsis;")
+            CType(__ctrl, IAttributeAccessor).SetAttribute("style", "width: 90%;font-weight: 100; max-width: 90%; overflow: hidden; text-overflow: ellipsis;")
             Dim __parser As IParserAccessor = CType(__ctrl, IParserAccessor)
             __parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                    "))
             Return __ctrl
@@ -454,7 +454,7 @@ Namespace ASP
             __ctrl = New HtmlGenericControl("div")
             Me.lblTechInstn = __ctrl
             __ctrl.ID = "lblTechInstn"
-            CType(__ctrl, IAttributeAccessor).SetAttribute("style", "width: 90%;font-weight: 100; font-weight: 100; max-width: 90%; overflow: hidden; text-overflow: ellipsis;")
+            CType(__ctrl, IAttributeAccessor).SetAttribute("style", "width: 90%;font-weight: 100; max-width: 90%; overflow: hidden; text-overflow: ellipsis;")
             Dim __parser As IParserAccessor = CType(__ctrl, IParserAccessor)
             __parser.AddParsedSubObject(New LiteralControl(vbCrLf & vbCrLf & "                                    "))
             Return __ctrl
@@ -2642,7 +2642,7 @@ Namespace ASP
             __ctrl = New HtmlGenericControl("div")
             Me.divEditedDates = __ctrl
             __ctrl.ID = "divEditedDates"
-            CType(__ctrl, IAttributeAccessor).SetAttribute("style", "box-sizing: border-box; width: 30%; height: 95%;" & vbCrLf & "                float: left; background-color: rgb(255, 255, 255); z-index: 1000; color: black;" & vbCrLf & "                padding: 5px; max-height: 90vh; height: 86vh; border: 1px solid #dedede; overflow-y: auto;")
+            CType(__ctrl, IAttributeAccessor).SetAttribute("style", "box-sizing: border-box; width: 30%;" & vbCrLf & "                float: left; background-color: rgb(255, 255, 255); z-index: 1000; color: black;" & vbCrLf & "                padding: 5px; max-height: 90vh; height: 86vh; border: 1px solid #dedede; overflow-y: auto;")
             Dim __parser As IParserAccessor = CType(__ctrl, IParserAccessor)
             __parser.AddParsedSubObject(New LiteralControl(vbCrLf & "            "))
             Return __ctrl
