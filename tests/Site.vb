@@ -107,6 +107,11 @@ Public Class WebPage
         Return WebUtility.HtmlDecode(Regex.Replace(m.Groups(2).Value, "<[^>]+>", "")).Trim()
     End Function
 
+    ''' <summary>The attributes of the element with the given id (empty when it is not on the page).</summary>
+    Public Function Attr(id As String) As Dictionary(Of String, String)
+        Return Attributes(Regex.Match(Html, "<\w+\b[^>]*\bid=""" & Regex.Escape(id) & """[^>]*>").Value)
+    End Function
+
     ''' <summary>The value the form posts for a field whose name ends with the given control id.</summary>
     Public Function Field(id As String) As String
         Dim key = Fields.Keys.FirstOrDefault(Function(k) k = id OrElse k.EndsWith("$" & id))
