@@ -18,7 +18,7 @@ pkill -f "vsftpd $run/vsftpd.conf" || true
 vsftpd "$run/vsftpd.conf" >/dev/null 2>&1 &
 
 # Mono FastCGI server behind nginx.
-pkill -f "fastcgi-mono-server4.exe.*$top/web" || true
+pkill -f fastcgi-mono-server4.exe && sleep 1 || true
 MONO_IOMAP=all nohup fastcgi-mono-server4 /applications=/:"$top/web" /socket=tcp:127.0.0.1:9000 \
   > "$run/fastcgi.log" 2>&1 &
 sed "s#@WEB@#$top/web#; s#@FTP@#$run/ftp#; s#@RUN@#$run#" "$top/scripts/nginx.conf" > "$run/nginx.conf"
