@@ -110,6 +110,10 @@ Partial Public Class Radiology_ResultEntryForm
             If CDbl(CType(e.Item.FindControl("hidRemoved"), HtmlInputHidden).Value) = 1 Then
                 e.Item.Visible = False
             End If
+        ElseIf e.Item.ItemType = ListItemType.Footer Then
+            ' Mono's HtmlSelect drops the options of its markup when the repeater binds it.
+            Dim reaction As HtmlSelect = CType(e.Item.FindControl("CmbReaction"), HtmlSelect)
+            If reaction.Items.Count = 0 Then reaction.Items.AddRange({New ListItem("No", "N"), New ListItem("Yes", "Y")})
         End If
     End Sub
 End Class

@@ -213,11 +213,9 @@ Partial Class Radiology_ResultEntryForm
                         SpnMlcIndication.Visible = False
                     End If
                     dtDetails.Clear()
-                    If strScanNo.Trim.Length > 0 Then
                         dtDetails = _RadiologyBll.GetRadiologyContrastDetails(strScanNo.Trim)
                         rptContrastDetails.DataSource = dtDetails
                         rptContrastDetails.DataBind()
-                    End If
                     ' No saved result exists on this path, so there is no previous entering user
                     ' to carry.
                     hidPreUserCode.Value = ""

@@ -112,6 +112,17 @@ Public Class WebPage
         Return Attributes(Regex.Match(Html, "<\w+\b[^>]*\bid=""" & Regex.Escape(id) & """[^>]*>").Value)
     End Function
 
+    ''' <summary>The posted name of a control in a repeater's rows: the last one (the entry row) unless a row index is given.</summary>
+    Public Function Name(repeater As String, id As String, Optional row As Integer = -1) As String
+        Dim names = Fields.Keys.Concat(ImageButtons).Concat(ButtonValues.Keys).Where(Function(k) k.StartsWith(repeater & "$") AndAlso k.EndsWith("$" & id)).OrderBy(Function(k) k).ToList()
+        Return If(row < 0, names.Last(), names(row))
+    End Function
+
+    ''' <summary>The values of a control in each visible row of a repeater, in order.</summary>
+    Public Function Rows(repeater As String, id As String) As List(Of String)
+        Return Regex.Matches(Html, "<input[^>]*name=""" & Regex.Escape(repeater) & "\$ctl\d+\$" & id & """[^>]*>").Select(Function(m) If(Attributes(m.Value).GetValueOrDefault("value"), "")).ToList()
+    End Function
+
     ''' <summary>The value the form posts for a field whose name ends with the given control id.</summary>
     Public Function Field(id As String) As String
         Dim key = Fields.Keys.FirstOrDefault(Function(k) k = id OrElse k.EndsWith("$" & id))
