@@ -21,7 +21,7 @@ Public Class SaveTests
         Dim page = site.Open(StudyA)
         page = Save(page, New Dictionary(Of String, String) From {
             {"ckFormContent", "<p>First text</p>"}, {"txtImpression", "<p>Normal.</p>"}, {"hdnReportId", "1"},
-            {"txtReportNameEdit", "Chest PA Normal"}, {"txtCount", "2"}, {"chkProvResult", "on"}})
+            {"txtReportNameEdit", "Chest PA Normal"}, {"txtCount", "2"}, {"chkProvResult", "on"}, {"hdnAssignedDocode", "D2"}})
         Assert.Contains("ShowError('Info','Data Saved Successfully ');", page.Html)
         Dim scan = Scans("B1001")
         Assert.Equal(1, scan.Rows.Count)
@@ -29,6 +29,7 @@ Public Class SaveTests
         Assert.Equal("P", CStr(scan.Rows(0)("SCAN_CHECKED")))
         Assert.Equal("EQ1", CStr(scan.Rows(0)("SRC_EQCODE")))
         Assert.Equal(2, CInt(scan.Rows(0)("SCN_REPEATCOUNT")))
+        Assert.Equal("D1,D2", CStr(Db.Query("SELECT GROUP_CONCAT(DO_CODE ORDER BY DO_CODE) AS d FROM scanresultdoctor WHERE SCAN_NO = " & scan.Rows(0)("SCAN_NO").ToString()).Rows(0)("d")))
         Assert.Equal("<p>First text</p>", page.Field("ckFormContent"))
         Assert.False(page.Attr("btnPrint").ContainsKey("disabled"))
 

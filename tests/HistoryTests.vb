@@ -1,0 +1,66 @@
+Imports System.Text.RegularExpressions
+Imports OpenQA.Selenium
+
+''' <summary>Jobs 11, 12 and 13: assigned radiologists, previous results and the edit history.</summary>
+Public Class HistoryTests
+    Private ReadOnly site As New Site()
+
+    Public Sub New()
+        Db.Reset()
+    End Sub
+
+    Private Function Radiologists(doCode As String, bmcSlno As String, pdCode As String) As String
+        Return site.CallMethod("LoadRadiologist", New With {.docode = doCode, .bmcslno = bmcSlno, .bmccnt = "1", .pdcode = pdCode}).GetString()
+    End Function
+
+    Private Shared Function Checked(html As String) As List(Of String)
+        Return Regex.Matches(html, "checked='checked' class='chkDoctor' data-docode='(\w+)'").Select(Function(m) m.Groups(1).Value).ToList()
+    End Function
+
+    <Fact>
+    Public Sub AssignedRadiologistsAreCheckedWhenResultDoctorsElseTheGivenDoctor()
+        Dim withoutResult = Radiologists("D2", "B1001", "RD001")
+        Assert.Contains("Radiologist One", withoutResult)
+        Assert.Equal({"D2"}, Checked(withoutResult))
+        Assert.Equal({"D1"}, Checked(Radiologists("D2", "B1002", "RD002")))
+        Assert.Equal("", Radiologists("D1", "B9999", "RD001"))
+    End Sub
+
+    <Fact>
+    Public Sub PreviousResultsListOnlyOtherVerifiedResults()
+        Dim html = site.CallMethod("LoadPreviousResult", New With {.ptno = "PT0001", .scanno = "0"}).GetString()
+        Assert.Contains("USG Abdomen", html)
+        Assert.Contains("data-scanno='1'", html)
+        Assert.Equal("", site.CallMethod("LoadPreviousResult", New With {.ptno = "PT0001", .scanno = "1"}).GetString())
+        Assert.Equal("", site.CallMethod("LoadPreviousResult", New With {.ptno = "PT0002", .scanno = "0"}).GetString())
+    End Sub
+
+    <Fact>
+    Public Sub EditHistoryListsEachSaveAndShowsOneVersion()
+        Dim history = Function(logDate As String) site.CallMethod("LoadEditedVersions", New With {.PdCode = "RD001", .bmcSlno = "B1001", .BmcCnt = "1", .pt_no = "PT0001", .LogDate = logDate}).GetString()
+        Assert.Equal("", history(""))
+        Dim page = site.Open("PdCode=RD001&BmcSlno=B1001&bmcCnt=1&PtNo=PT0001")
+        page = site.PostBack(page, "btnSave", New Dictionary(Of String, String) From {{"ckFormContent", "<p>Version one</p>"}})
+        Threading.Thread.Sleep(1100)
+        site.PostBack(page, "btnSave", New Dictionary(Of String, String) From {{"ckFormContent", "<p>Version two</p>"}, {"chkVerified", "on"}})
+        Dim list = history("")
+        Assert.Contains("Radiologist One", list)
+        Assert.Contains("Verified", list)
+        Dim dates = Regex.Matches(list, "data-logdate='([^']+)'").Select(Function(m) m.Groups(1).Value).ToList()
+        Assert.Equal(2, dates.Count)
+        Assert.Equal({"<p>Version one</p>", "<p>Version two</p>"}, dates.Select(Function(d) history(d)).OrderBy(Function(t) t))
+    End Sub
+
+    <Fact>
+    Public Sub TheAssignedRadiologistsDialogStoresTheChoice()
+        Using browser As New Browser()
+            browser.Open("PdCode=RD001&BmcSlno=B1001&bmcCnt=1&PtNo=PT0001")
+            browser.Driver.FindElement(By.Id("btnAssign")).Click()
+            browser.WaitFor("$('#divRadiologist .chkDoctor').length == 2")
+            browser.Driver.FindElement(By.CssSelector("#divRadiologist .ChkAll")).Click()
+            browser.Driver.FindElements(By.CssSelector(".ui-dialog-buttonpane button")).First(Function(b) b.Displayed AndAlso b.Text = "OK").Click()
+            browser.WaitFor("$('#hdnAssignedDocode').val() != 'D1'")
+            Assert.Equal("D1,D2", CStr(browser.Script("return $('#hdnAssignedDocode').val();")))
+        End Using
+    End Sub
+End Class
