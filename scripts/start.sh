@@ -5,7 +5,9 @@
 set -e
 top=$(cd "$(dirname "$0")/.." && pwd)
 run=${RUN_DIR:-/var/tmp/radiology}
-mkdir -p "$run/ftp/PatientDocs" "$top/web/Documents/Temp" "$top/web/Errorlog"
+mkdir -p "$top/web/Documents/Temp" "$top/web/Errorlog"
+# The patients' folders belong to the patient-file part of the larger system: made here for the sample patients.
+mkdir -p "$run/ftp/PatientDocs/PT0001" "$run/ftp/PatientDocs/PT0002"
 bash "$top/scripts/db.sh"
 
 # FTP: a local user whose home is the image folder, which nginx serves under /ftp/.

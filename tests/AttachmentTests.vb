@@ -1,0 +1,75 @@
+Imports System.IO
+Imports System.Net.Http
+Imports OpenQA.Selenium
+
+''' <summary>Job 14: images attached through FTP, listed with their links, and deleted.</summary>
+Public Class AttachmentTests
+    Const StudyA As String = "PdCode=RD001&BmcSlno=B1001&bmcCnt=1&PtNo=PT0001"
+    Private ReadOnly site As New Site()
+    Private Shared ReadOnly Image As Byte() = Convert.FromBase64String("iVBORw0KGgoAAAANSUhEUgAAAAEAAAABCAYAAAAfFcSJAAAADUlEQVR4nGNgYGD4DwABBAEAwS2OUAAAAABJRU5ErkJggg==")
+
+    Public Sub New()
+        Db.Reset()
+    End Sub
+
+    Private Function Upload(ptNo As String, bmcSlno As String) As String
+        Return site.CallMethod("UploadImage", New With {.data = Convert.ToBase64String(Image), .ext = "png", .bmcslno = bmcSlno,
+                                                        .billdate = "15/12/2026 10:00:00 AM", .ptno = ptNo, .pdcode = "RD001"}).GetProperty("Flag").GetString()
+    End Function
+
+    Private Function Status(url As String) As Integer
+        Return CInt(site.Http.GetAsync(url).Result.StatusCode)
+    End Function
+
+    <Fact>
+    Public Sub TwoImagesAreListedWithWorkingLinksAndOneIsDeleted()
+        Assert.Equal("Success", Upload("PT0001", "B1001"))
+        Threading.Thread.Sleep(1100)
+        Assert.Equal("Success", Upload("PT0001", "B1001"))
+        Dim page = site.Open(StudyA)
+        Dim links = page.Rows("rptAttachmants", "hidPath")
+        Assert.Equal(2, links.Count)
+        Assert.All(links, Sub(link) Assert.Equal(Image, site.Http.GetByteArrayAsync(link).Result))
+
+        Dim name = page.Rows("rptAttachmants", "hidFilename")(0)
+        Assert.Equal("Success", site.CallMethod("DeleteImage", New With {.imageName = name, .ptno = "PT0001", .bmcslno = "B1001", .pdcode = "RD001"}).GetString())
+        Assert.Equal(404, Status(links(0)))
+        page = site.PostBack(site.Open(StudyA), "btnUpload")
+        Assert.Equal({links(1)}, page.Rows("rptAttachmants", "hidPath"))
+        Assert.Equal(1, Db.Query("SELECT * FROM radattachment").Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub ANameWithPathCharactersIsRefused()
+        Assert.Equal("Failure", Upload("../PT0001", "B1001"))
+        Assert.Equal(0, Db.Query("SELECT * FROM radattachment").Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub APatientWithoutAFolderRowUsesTheHospitalSettings()
+        Assert.Equal(0, Db.Query("SELECT * FROM scannedfilepath WHERE PT_NO = 'PT0002'").Rows.Count)
+        Assert.Equal("Success", Upload("PT0002", "B1003"))
+        Dim page = site.Open("PdCode=RD001&BmcSlno=B1003&bmcCnt=1&PtNo=PT0002")
+        Dim link = page.Rows("rptAttachmants", "hidPath").Single()
+        Assert.StartsWith("http://127.0.0.1:8080/ftp/PatientDocs/PT0002/RadiologyImages/", link)
+        Assert.Equal(200, Status(link))
+    End Sub
+
+    <Fact>
+    Public Sub DeletingAFileAlreadyGoneStillSucceeds()
+        Assert.Equal("Success", site.CallMethod("DeleteImage", New With {.imageName = "gone.png", .ptno = "PT0001", .bmcslno = "B1001", .pdcode = "RD001"}).GetString())
+    End Sub
+
+    <Fact>
+    Public Sub AttachingAFileFromThePageListsIt()
+        Dim file = Path.Combine(Path.GetTempPath(), "scan.png")
+        IO.File.WriteAllBytes(file, Image)
+        Using browser As New Browser()
+            browser.Open(StudyA)
+            browser.Driver.FindElement(By.Id("FupFname")).SendKeys(file)
+            browser.Driver.FindElement(By.Id("btnAttach")).Click()
+            browser.WaitFor("$(""[id*='hidFilename']"").length == 1")
+        End Using
+        Assert.Equal(1, Db.Query("SELECT * FROM radattachment").Rows.Count)
+    End Sub
+End Class
