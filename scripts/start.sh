@@ -16,13 +16,15 @@ echo radftp:radftp | chpasswd
 grep -qx /bin/false /etc/shells || echo /bin/false >> /etc/shells
 chown -R radftp "$run/ftp"; chmod 755 "$run" "$run/ftp"
 sed "s#@FTP@#$run/ftp#" "$top/scripts/vsftpd.conf" > "$run/vsftpd.conf"
-pkill -f "vsftpd $run/vsftpd.conf" || true
+[ -f "$run/vsftpd.pid" ] && kill "$(cat "$run/vsftpd.pid")" 2>/dev/null && sleep 1 || true
 vsftpd "$run/vsftpd.conf" >/dev/null 2>&1 &
+echo $! > "$run/vsftpd.pid"
 
 # Mono FastCGI server behind nginx.
-pkill -f fastcgi-mono-server4.exe && sleep 1 || true
+[ -f "$run/fastcgi.pid" ] && kill "$(cat "$run/fastcgi.pid")" 2>/dev/null && sleep 1 || true
 MONO_IOMAP=all nohup fastcgi-mono-server4 /applications=/:"$top/web" /socket=tcp:127.0.0.1:9000 \
   > "$run/fastcgi.log" 2>&1 &
+echo $! > "$run/fastcgi.pid"
 sed "s#@WEB@#$top/web#; s#@FTP@#$run/ftp#; s#@RUN@#$run#" "$top/scripts/nginx.conf" > "$run/nginx.conf"
 [ -f "$run/nginx.pid" ] && kill "$(cat "$run/nginx.pid")" 2>/dev/null && sleep 1 || true
 nginx -c "$run/nginx.conf" </dev/null >/dev/null 2>&1

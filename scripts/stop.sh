@@ -1,7 +1,6 @@
 #!/usr/bin/env bash
 # Stops what scripts/start.sh started.
 run=${RUN_DIR:-/var/tmp/radiology}
-[ -f "$run/nginx.pid" ] && kill "$(cat "$run/nginx.pid")" 2>/dev/null
-pkill -f fastcgi-mono-server4.exe; pkill -f "vsftpd $run/vsftpd.conf"
+for p in nginx fastcgi vsftpd; do [ -f "$run/$p.pid" ] && kill "$(cat "$run/$p.pid")" 2>/dev/null; done
 mariadb-admin --socket="$run/mysqld.sock" shutdown 2>/dev/null
 true

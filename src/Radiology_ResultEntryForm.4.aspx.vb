@@ -76,13 +76,13 @@ Partial Class Radiology_ResultEntryForm
                     Dim lastRowdup As Control
                     lastRowdup = rptFilimDetails.Controls(rptFilimDetails.Controls.Count - 1).Controls(0)
 
-                    ' In edit mode, when the entry row's code is already listed, the existing row
-                    ' is reused and its fields are overwritten below instead of adding a new one.
+                    ' In edit mode, when the entry row's code is already listed, the listed row that
+                    ' is not removed is reused and its fields are overwritten below instead of adding a new one.
                     ' The flag is then cleared so the next add is a plain add. hdnMode is also set
                     ' and cleared by RptMedication_ItemCommand.
                     If (dtReportDetails.Select("FL_CODE='" & CType(lastRowdup.FindControl("hidFilimCode"), HtmlInputHidden).Value & "'").Count <> 0) And (hdnMode.Value = "E") Then
                         hdnMode.Value = ""
-                        drReportRow = dtReportDetails.Select("FL_CODE='" & CType(lastRowdup.FindControl("hidFilimCode"), HtmlInputHidden).Value & "'").FirstOrDefault
+                        drReportRow = dtReportDetails.Select("FL_CODE='" & CType(lastRowdup.FindControl("hidFilimCode"), HtmlInputHidden).Value & "' AND Removed<>1").FirstOrDefault
                     Else
                         ' A new row is made when the code is not listed, or when any row with that
                         ' code has Removed=1. A removed row stays in the table, so re-adding a
@@ -104,10 +104,8 @@ Partial Class Radiology_ResultEntryForm
                     drReportRow("FL_CODE") = CType(lastRowdup.FindControl("hidFilimCode"), HtmlInputHidden).Value
                     drReportRow("FLN_USED") = CType(lastRowdup.FindControl("txtnoFilmUsed"), HtmlInputText).Value
                     drReportRow("FLN_WASTED") = CType(lastRowdup.FindControl("txtnoFilmWasted"), HtmlInputText).Value
-                    ' Repeats the test above on the unchanged table, so it matches the NewRow
-                    ' branch. In the plain edit case the row is already in the table and is not
-                    ' added again.
-                    If (dtReportDetails.Select("FL_CODE='" & CType(lastRowdup.FindControl("hidFilimCode"), HtmlInputHidden).Value & "'").Count = 0) Or (dtReportDetails.Select("FL_CODE='" & CType(lastRowdup.FindControl("hidFilimCode"), HtmlInputHidden).Value & "' AND Removed=1").Count <> 0) Then
+                    ' Only a new row is added; an edited row is already in the table.
+                    If drReportRow.RowState = DataRowState.Detached Then
                         dtReportDetails.Rows.Add(drReportRow)
                     End If
 
@@ -168,14 +166,16 @@ Partial Class Radiology_ResultEntryForm
                     rptFilimDetails.DataSource = dtReportDetails
                     rptFilimDetails.DataBind()
                     DeleterptFilimDetails = Nothing
-                ' Empties the entry row without rebinding, so the listed rows are untouched.
+                ' Empties the entry row and ends edit mode without rebinding, so the listed rows are untouched.
                 Case "ClearItem"
+                    hdnMode.Value = ""
                     Dim lastRow As System.Web.UI.Control
                     lastRow = rptFilimDetails.Controls(rptFilimDetails.Controls.Count - 1).Controls(0)
                     CType(lastRow.FindControl("txtFilim"), HtmlInputText).Value = String.Empty
                     CType(lastRow.FindControl("hidFilimCode"), HtmlInputHidden).Value = String.Empty
                     CType(lastRow.FindControl("txtnoFilmUsed"), HtmlInputText).Value = String.Empty
                     CType(lastRow.FindControl("txtnoFilmWasted"), HtmlInputText).Value = String.Empty
+                    CType(lastRow.FindControl("txtFilim"), HtmlInputText).Disabled = False
                     lastRow = Nothing
             End Select
         Catch ex As Exception
@@ -359,11 +359,11 @@ Partial Class Radiology_ResultEntryForm
                     lastRowdup = RptMedication.Controls(RptMedication.Controls.Count - 1).Controls(0)
 
                     ' Same edit-mode rule as for films: with hdnMode "E" and the code present, the
-                    ' existing row is updated in place and the flag is cleared. The flag is shared
+                    ' listed row that is not removed is updated in place and the flag is cleared. The flag is shared
                     ' with rptFilimDetails_ItemCommand.
                     If (dtReportDetails.Select("ItemCode='" & CType(lastRowdup.FindControl("hidMedicineCode"), HtmlInputHidden).Value & "'").Count <> 0) And (hdnMode.Value = "E") Then
                         hdnMode.Value = ""
-                        drReportRow = dtReportDetails.Select("ItemCode='" & CType(lastRowdup.FindControl("hidMedicineCode"), HtmlInputHidden).Value & "'").FirstOrDefault
+                        drReportRow = dtReportDetails.Select("ItemCode='" & CType(lastRowdup.FindControl("hidMedicineCode"), HtmlInputHidden).Value & "' AND Removed<>1").FirstOrDefault
                     Else
                         ' A new row is made when the code is absent or any row with it is marked
                         ' removed. Otherwise the duplicate is refused and focus goes back to the
@@ -388,7 +388,7 @@ Partial Class Radiology_ResultEntryForm
 
                     drReportRow("ITChecked") = IIf(CType(lastRowdup.FindControl("chkMedGiven"), HtmlInputCheckBox).Checked = True, "Y", "N")
 
-                    If (dtReportDetails.Select("ItemCode='" & CType(lastRowdup.FindControl("hidMedicineCode"), HtmlInputHidden).Value & "'").Count = 0) Or (dtReportDetails.Select("ItemCode='" & CType(lastRowdup.FindControl("hidMedicineCode"), HtmlInputHidden).Value & "' AND Removed=1").Count <> 0) Then
+                    If drReportRow.RowState = DataRowState.Detached Then
                         dtReportDetails.Rows.Add(drReportRow)
                     End If
 
@@ -455,6 +455,7 @@ Partial Class Radiology_ResultEntryForm
                     DeleterptMedication = Nothing
                     _genFun.RunScript(Me, "loadTabs();Tab2Selection();", True)
                 Case "ClearItem"
+                    hdnMode.Value = ""
                     Dim lastRow As System.Web.UI.Control
                     lastRow = RptMedication.Controls(RptMedication.Controls.Count - 1).Controls(0)
                     CType(lastRow.FindControl("txtMedicineName"), HtmlInputText).Value = String.Empty

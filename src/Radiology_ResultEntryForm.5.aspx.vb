@@ -409,6 +409,8 @@ Partial Class Radiology_ResultEntryForm
             _genFun.AddToLogFile("Method : " & System.Reflection.MethodInfo.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
             Dim response As FtpWebResponse = ex.Response
             If response.StatusCode = FtpStatusCode.ActionNotTakenFileUnavailable Then
+                Dim objRadioBLL As New RadiologyBLL
+                objRadioBLL.DeleteImage(ptno, bmcslno, pdcode, imageName)
                 Return "Success"
             End If
             response.Close()

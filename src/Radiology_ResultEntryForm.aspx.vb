@@ -196,7 +196,7 @@ Partial Public Class Radiology_ResultEntryForm
             DivPreliminary.Visible = False
         End If
         rCount = DT.Select("[CMENU_UNIQUEID]='PROVISIONALRESULT'").Count
-        If rCount = 1 Then
+        If rCount = 1 And Request("FromPage") <> "V" Then
             DivProResult.Visible = True
         Else
             DivProResult.Visible = False

@@ -56,8 +56,12 @@ Public Class AttachmentTests
     End Sub
 
     <Fact>
-    Public Sub DeletingAFileAlreadyGoneStillSucceeds()
+    Public Sub DeletingAFileAlreadyGoneRemovesItsRecord()
+        Db.Execute("INSERT INTO radattachment (PT_NO, BMC_SLNO, PD_CODE, RAC_MODULE, RAC_FILENAME, RAC_DATE) VALUES ('PT0001', 'B1001', 'RD001', 'RD', 'gone.png', NOW())")
+        Assert.Equal({"gone.png"}, site.Open(StudyA).Rows("rptAttachmants", "hidFilename"))
         Assert.Equal("Success", site.CallMethod("DeleteImage", New With {.imageName = "gone.png", .ptno = "PT0001", .bmcslno = "B1001", .pdcode = "RD001"}).GetString())
+        Assert.Equal(0, Db.Query("SELECT * FROM radattachment").Rows.Count)
+        Assert.Empty(site.Open(StudyA).Rows("rptAttachmants", "hidFilename"))
     End Sub
 
     <Fact>

@@ -7,12 +7,12 @@ Public Class Browser
     Implements IDisposable
     Public ReadOnly Driver As ChromeDriver
 
-    Public Sub New()
+    Public Sub New(Optional user As String = "U1", Optional userName As String = "Radiologist One", Optional doCode As String = "D1")
         Dim options As New ChromeOptions With {.BinaryLocation = "/usr/bin/chromium"}
         options.AddArguments("--headless", "--no-sandbox", "--disable-gpu", "--disable-quic", "--no-first-run",
                              "--disable-background-networking", "--disable-component-update", "--disable-sync", "--window-size=1300,1000")
         Driver = New ChromeDriver(ChromeDriverService.CreateDefaultService("/usr/bin", "chromedriver"), options)
-        Driver.Navigate().GoToUrl(Site.Root & "Login.aspx?UserCode=U1&UserName=Radiologist%20One&HoCode=MH1&OutletCode=OU1&DoCode=D1")
+        Driver.Navigate().GoToUrl(Site.Root & "Login.aspx?UserCode=" & user & "&UserName=" & Uri.EscapeDataString(userName) & "&HoCode=MH1&OutletCode=OU1&DoCode=" & doCode)
     End Sub
 
     Public Sub Open(query As String)

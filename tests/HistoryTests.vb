@@ -45,10 +45,10 @@ Public Class HistoryTests
         site.PostBack(page, "btnSave", New Dictionary(Of String, String) From {{"ckFormContent", "<p>Version two</p>"}, {"chkVerified", "on"}})
         Dim list = history("")
         Assert.Contains("Radiologist One", list)
-        Assert.Contains("Verified", list)
-        Dim dates = Regex.Matches(list, "data-logdate='([^']+)'").Select(Function(m) m.Groups(1).Value).ToList()
-        Assert.Equal(2, dates.Count)
-        Assert.Equal({"<p>Version one</p>", "<p>Version two</p>"}, dates.Select(Function(d) history(d)).OrderBy(Function(t) t))
+        ' Each listed save, by its date, shows its own text and status.
+        Dim statuses = Regex.Matches(list, "data-logdate='([^']+)'>\s*<td>\d+</td>\s*<td>[^<]*</td>\s*<td>([^<]*)</td>").
+            ToDictionary(Function(m) history(m.Groups(1).Value), Function(m) m.Groups(2).Value)
+        Assert.Equal(New Dictionary(Of String, String) From {{"<p>Version one</p>", "Not Verified"}, {"<p>Version two</p>", "Verified"}}, statuses)
     End Sub
 
     <Fact>

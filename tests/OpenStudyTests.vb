@@ -90,5 +90,6 @@ Public Class OpenStudyTests
         Dim print = page.Attr("btnPrint")
         Assert.False(print.ContainsKey("disabled"))
         Assert.Equal("PT0001", page.Text("DivPtNo"))
+        Assert.Null(page.Text("DivProResult"))
     End Sub
 End Class

@@ -107,4 +107,35 @@ Public Class RowsTests
         Assert.Equal({"IT001"}, page.Rows("RptMedication", "hidITMedicineCode"))
         Assert.Contains("loadTabs();Tab2Selection();", page.Html)
     End Sub
+
+    <Fact>
+    Public Sub ClearEndsEditModeAndAReAddedSavedRowIsEditedInPlace()
+        ' In edit mode the name box is disabled, so the browser posts no name.
+        Dim film = Function(used As String, name As String) New Dictionary(Of String, String) From {{"hidFilimCode", "FL01"}, {"txtnoFilmUsed", used}, {"txtFilim", name}}.
+            Where(Function(kv) kv.Value IsNot Nothing).ToDictionary(Function(kv) kv.Key, Function(kv) kv.Value)
+        Dim medicine = Function(remarks As String, name As String) New Dictionary(Of String, String) From {{"hidMedicineCode", "IT001"}, {"txtMedremarks", remarks}, {"txtMedicineName", name}}.
+            Where(Function(kv) kv.Value IsNot Nothing).ToDictionary(Function(kv) kv.Key, Function(kv) kv.Value)
+        Dim page = site.Open(StudyB)
+        page = Press(page, "rptFilimDetails", "imgEdit", row:=0)
+        page = Press(page, "rptFilimDetails", "imgclear")
+        Assert.DoesNotMatch("<input[^>]*name=""rptFilimDetails\$ctl\d+\$txtFilim""[^>]*disabled", page.Html)
+        page = Press(page, "rptFilimDetails", "imgAdd", film("5", "8 x 10 inch"))
+        Assert.Contains("ShowError('Warning','Film Already added');", page.Html)
+        page = Press(page, "rptFilimDetails", "imgDelete", row:=0)
+        page = Press(page, "rptFilimDetails", "imgAdd", film("5", "8 x 10 inch"))
+        page = Press(page, "rptFilimDetails", "imgEdit", row:=0)
+        page = Press(page, "rptFilimDetails", "imgAdd", film("6", Nothing))
+        Assert.DoesNotContain("Error on add or edit filim details", page.Html)
+        Assert.Equal({"6"}, page.Rows("rptFilimDetails", "hidFilimUsed"))
+
+        page = Press(page, "RptMedication", "imgEdit", row:=0)
+        page = Press(page, "RptMedication", "imgclear")
+        page = Press(page, "RptMedication", "imgAdd", medicine("IV", "INJ. BUSCOPAN 20MG"))
+        Assert.Contains("ShowError('Warning','Medicine Already added');", page.Html)
+        page = Press(page, "RptMedication", "imgDelete", row:=0)
+        page = Press(page, "RptMedication", "imgAdd", medicine("IV", "INJ. BUSCOPAN 20MG"))
+        page = Press(page, "RptMedication", "imgEdit", row:=0)
+        page = Press(page, "RptMedication", "imgAdd", medicine("IM", Nothing))
+        Assert.Equal({"IM"}, page.Rows("RptMedication", "hidItRemarks"))
+    End Sub
 End Class

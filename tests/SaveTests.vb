@@ -74,9 +74,12 @@ Public Class SaveTests
     <Fact>
     Public Sub WhenVerificationIsRequiredEverySaveIsVerified()
         Db.Execute("UPDATE radparameter SET RPC_RESULTVERIREQUIRED = 'Y'")
-        Save(site.Open(StudyA), New Dictionary(Of String, String) From {{"ckFormContent", "<p>Text</p>"}})
-        Assert.Equal("Y", CStr(Scans("B1001").Rows(0)("SCAN_CHECKED")))
-        Assert.Contains(",", Db.Query("SELECT GROUP_CONCAT(DO_CODE) AS d FROM scanresultdoctor").Rows(0)("d").ToString())
+        ' Signed in as doctor D2, who is not the report's radiologist: a verified save assigns both.
+        Dim other As New Site("U1", "Radiologist One", "D2")
+        other.PostBack(other.Open(StudyA), "btnSave", New Dictionary(Of String, String) From {{"ckFormContent", "<p>Text</p>"}})
+        Dim scan = Scans("B1001").Rows(0)
+        Assert.Equal("Y", CStr(scan("SCAN_CHECKED")))
+        Assert.Equal("D1,D2", CStr(Db.Query("SELECT GROUP_CONCAT(DO_CODE ORDER BY DO_CODE) AS d FROM scanresultdoctor WHERE SCAN_NO = " & scan("SCAN_NO").ToString()).Rows(0)("d")))
     End Sub
 
     Private Shared Function AutosaveArgs(text As String) As Object
@@ -96,6 +99,22 @@ Public Class SaveTests
         Assert.Equal("<p>Autosaved</p>", CStr(Scans("B1001").Rows(0)("SCANDATA")))
         Assert.Equal("<p>Auto impression</p>", CStr(Scans("B1001").Rows(0)("IMPRESSION")))
         Assert.Equal("A", New Site(user:=Nothing).CallMethod("SaveScanData", AutosaveArgs("x")).GetString())
+    End Sub
+
+    <Fact>
+    Public Sub AutosaveByAUserWhoCannotVerifyKeepsAVerifiedResultVerified()
+        Db.Execute("UPDATE radparameter SET RPC_AUTOSAVEINTERVAL = 3")
+        Using browser As New Browser("U2", "Radiologist Two", "D2")
+            browser.Open(StudyB)
+            Dim deadline = Date.Now.AddSeconds(15)
+            Do While Db.Query("SELECT * FROM scanresultversion WHERE SCAN_NO = 1").Rows.Count < 2 AndAlso Date.Now < deadline
+                Threading.Thread.Sleep(500)
+            Loop
+        End Using
+        Dim scan = Scans("B1002").Rows(0)
+        Assert.Equal("U2", CStr(scan("SCAN_ENTUSCODE")))
+        Assert.Equal("Y", CStr(scan("SCAN_CHECKED")))
+        Assert.Equal("D1", CStr(scan("SRC_RADDOCODE")))
     End Sub
 
     <Fact>
