@@ -6,6 +6,8 @@ set -e
 top=$(cd "$(dirname "$0")/.." && pwd)
 run=${RUN_DIR:-/var/tmp/radiology}
 mkdir -p "$top/web/Documents/Temp" "$top/web/Errorlog"
+# Stops the server that these scripts started under the given name, by its pid file.
+stop_server() { [ -f "$run/$1.pid" ] && kill "$(cat "$run/$1.pid")" 2>/dev/null && sleep 1; true; }
 # The patients' folders belong to the patient-file part of the larger system: made here for the sample patients.
 mkdir -p "$run/ftp/PatientDocs/PT0001" "$run/ftp/PatientDocs/PT0002"
 bash "$top/scripts/db.sh"
@@ -16,17 +18,17 @@ echo radftp:radftp | chpasswd
 grep -qx /bin/false /etc/shells || echo /bin/false >> /etc/shells
 chown -R radftp "$run/ftp"; chmod 755 "$run" "$run/ftp"
 sed "s#@FTP@#$run/ftp#" "$top/scripts/vsftpd.conf" > "$run/vsftpd.conf"
-[ -f "$run/vsftpd.pid" ] && kill "$(cat "$run/vsftpd.pid")" 2>/dev/null && sleep 1 || true
+stop_server vsftpd
 vsftpd "$run/vsftpd.conf" >/dev/null 2>&1 &
 echo $! > "$run/vsftpd.pid"
 
 # Mono FastCGI server behind nginx.
-[ -f "$run/fastcgi.pid" ] && kill "$(cat "$run/fastcgi.pid")" 2>/dev/null && sleep 1 || true
+stop_server fastcgi
 MONO_IOMAP=all nohup fastcgi-mono-server4 /applications=/:"$top/web" /socket=tcp:127.0.0.1:9000 \
   > "$run/fastcgi.log" 2>&1 &
 echo $! > "$run/fastcgi.pid"
 sed "s#@WEB@#$top/web#; s#@FTP@#$run/ftp#; s#@RUN@#$run#" "$top/scripts/nginx.conf" > "$run/nginx.conf"
-[ -f "$run/nginx.pid" ] && kill "$(cat "$run/nginx.pid")" 2>/dev/null && sleep 1 || true
+stop_server nginx
 nginx -c "$run/nginx.conf" </dev/null >/dev/null 2>&1
 for i in $(seq 90); do
   curl -s -o /dev/null "http://127.0.0.1:8080/Login.aspx?Logout=1" && break; sleep 1

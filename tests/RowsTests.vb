@@ -110,32 +110,30 @@ Public Class RowsTests
 
     <Fact>
     Public Sub ClearEndsEditModeAndAReAddedSavedRowIsEditedInPlace()
-        ' In edit mode the name box is disabled, so the browser posts no name.
-        Dim film = Function(used As String, name As String) New Dictionary(Of String, String) From {{"hidFilimCode", "FL01"}, {"txtnoFilmUsed", used}, {"txtFilim", name}}.
-            Where(Function(kv) kv.Value IsNot Nothing).ToDictionary(Function(kv) kv.Key, Function(kv) kv.Value)
-        Dim medicine = Function(remarks As String, name As String) New Dictionary(Of String, String) From {{"hidMedicineCode", "IT001"}, {"txtMedremarks", remarks}, {"txtMedicineName", name}}.
-            Where(Function(kv) kv.Value IsNot Nothing).ToDictionary(Function(kv) kv.Key, Function(kv) kv.Value)
+        Dim film As New Dictionary(Of String, String) From {{"hidFilimCode", "FL01"}, {"txtFilim", "8 x 10 inch"}, {"txtnoFilmUsed", "5"}}
+        Dim medicine As New Dictionary(Of String, String) From {{"hidMedicineCode", "IT001"}, {"txtMedicineName", "INJ. BUSCOPAN 20MG"}, {"txtMedremarks", "IV"}}
         Dim page = site.Open(StudyB)
         page = Press(page, "rptFilimDetails", "imgEdit", row:=0)
         page = Press(page, "rptFilimDetails", "imgclear")
         Assert.DoesNotMatch("<input[^>]*name=""rptFilimDetails\$ctl\d+\$txtFilim""[^>]*disabled", page.Html)
-        page = Press(page, "rptFilimDetails", "imgAdd", film("5", "8 x 10 inch"))
+        page = Press(page, "rptFilimDetails", "imgAdd", film)
         Assert.Contains("ShowError('Warning','Film Already added');", page.Html)
         page = Press(page, "rptFilimDetails", "imgDelete", row:=0)
-        page = Press(page, "rptFilimDetails", "imgAdd", film("5", "8 x 10 inch"))
+        page = Press(page, "rptFilimDetails", "imgAdd", film)
         page = Press(page, "rptFilimDetails", "imgEdit", row:=0)
-        page = Press(page, "rptFilimDetails", "imgAdd", film("6", Nothing))
+        ' In edit mode the name box is disabled, so the browser posts no name.
+        page = Press(page, "rptFilimDetails", "imgAdd", New Dictionary(Of String, String) From {{"hidFilimCode", "FL01"}, {"txtnoFilmUsed", "6"}})
         Assert.DoesNotContain("Error on add or edit filim details", page.Html)
         Assert.Equal({"6"}, page.Rows("rptFilimDetails", "hidFilimUsed"))
 
         page = Press(page, "RptMedication", "imgEdit", row:=0)
         page = Press(page, "RptMedication", "imgclear")
-        page = Press(page, "RptMedication", "imgAdd", medicine("IV", "INJ. BUSCOPAN 20MG"))
+        page = Press(page, "RptMedication", "imgAdd", medicine)
         Assert.Contains("ShowError('Warning','Medicine Already added');", page.Html)
         page = Press(page, "RptMedication", "imgDelete", row:=0)
-        page = Press(page, "RptMedication", "imgAdd", medicine("IV", "INJ. BUSCOPAN 20MG"))
+        page = Press(page, "RptMedication", "imgAdd", medicine)
         page = Press(page, "RptMedication", "imgEdit", row:=0)
-        page = Press(page, "RptMedication", "imgAdd", medicine("IM", Nothing))
+        page = Press(page, "RptMedication", "imgAdd", New Dictionary(Of String, String) From {{"hidMedicineCode", "IT001"}, {"txtMedremarks", "IM"}})
         Assert.Equal({"IM"}, page.Rows("RptMedication", "hidItRemarks"))
     End Sub
 End Class
