@@ -228,7 +228,7 @@ Partial Public Class Radiology_ResultEntryForm
                 bmccnt = bmccnt & hdnLinkBmcCnt.Value
             End If
             If oResDto.RadResultChecked = "Y" Then
-                If hdnAssignedDocode.Value.IndexOf(Session("DoCode")) < 0 Then
+                If ("," & hdnAssignedDocode.Value & ",").IndexOf("," & Session("DoCode") & ",") < 0 Then
                     If hdnAssignedDocode.Value <> "" Then
                         hdnAssignedDocode.Value += ","
                     End If
@@ -237,7 +237,7 @@ Partial Public Class Radiology_ResultEntryForm
                 End If
 
             End If
-            If hdnAssignedDocode.Value.IndexOf(hidRadiologist.Value) < 0 Then
+            If ("," & hdnAssignedDocode.Value & ",").IndexOf("," & hidRadiologist.Value & ",") < 0 Then
                 If hdnAssignedDocode.Value <> "" Then
                     hdnAssignedDocode.Value += ","
                 End If

@@ -107,7 +107,7 @@ Partial Public Class Radiology_ResultEntryForm
                     If resultsFilteredByTypeAndCode.Rows.Count > 0 Then
                         For Each dr As DataRow In resultsFilteredByTypeAndCode.Rows
 
-                            sb_HTML.AppendLine("<li><a href=""javascript:InsertForm('" & dr("REPORTNAME").ToString.Replace("'", "''") & "','" & IIf(IsDBNull(dr("FORMID")) = True, "", dr("FORMID")) & "');"">" & HighlightFilter(dr("DATATYPE") & "-" & dr("REPORTNAME").ToString.Replace("'", "''"), paramData("sFilter").Replace("'", "''"), paramData("sFilter").ToString.Replace("'", "''")) & "</a></li>")
+                            sb_HTML.AppendLine("<li><a href=""javascript:InsertForm('" & ScriptText(dr("REPORTNAME")) & "','" & IIf(IsDBNull(dr("FORMID")) = True, "", dr("FORMID")) & "');"">" & HighlightFilter(dr("DATATYPE") & "-" & dr("REPORTNAME").ToString, paramData("sFilter"), paramData("sFilter").ToString) & "</a></li>")
                         Next
                         sb_HTML.AppendLine("</Ul>")
                     Else
@@ -122,7 +122,7 @@ Partial Public Class Radiology_ResultEntryForm
                     If dtDocs.Rows.Count > 0 Then
                         sb_HTML.AppendLine("<Ul>")
                         For Each dtrow As DataRow In dtDocs.Rows
-                            sb_HTML.AppendLine("<li><a href='javascript:void(0)' onclick=""javascript:InsertRadiolgist('" & dtrow("DOC_NAME") & "','" & dtrow("do_Code") & "');"">" & HighlightFilter(dtrow("DOC_NAME").ToString(), paramData("sFilter"), paramData("sFilter")) & "</a></li>")
+                            sb_HTML.AppendLine("<li><a href='javascript:void(0)' onclick=""javascript:InsertRadiolgist('" & ScriptText(dtrow("DOC_NAME")) & "','" & ScriptText(dtrow("do_Code")) & "');"">" & HighlightFilter(dtrow("DOC_NAME").ToString(), paramData("sFilter"), paramData("sFilter")) & "</a></li>")
                         Next
                         sb_HTML.AppendLine("</Ul>")
                     Else
@@ -139,7 +139,7 @@ Partial Public Class Radiology_ResultEntryForm
                         sb_HTML.AppendLine("<Ul>")
                     End If
                     For Each dtrow As DataRow In dtDocs.Rows
-                        sb_HTML.AppendLine("<li><a href='javascript:void(0)' onclick=""javascript:InsertMachine('" & dtrow("EQ_NAME") & "','" & dtrow("EQ_CODE") & "');"">" & HighlightFilter(dtrow("EQ_NAME").ToString(), paramData("sFilter").Replace("'", "''"), paramData("sFilter")) & "</a></li>")
+                        sb_HTML.AppendLine("<li><a href='javascript:void(0)' onclick=""javascript:InsertMachine('" & ScriptText(dtrow("EQ_NAME")) & "','" & ScriptText(dtrow("EQ_CODE")) & "');"">" & HighlightFilter(dtrow("EQ_NAME").ToString(), paramData("sFilter").Replace("'", "''"), paramData("sFilter")) & "</a></li>")
                     Next
                     If dtDocs.Rows.Count > 0 Then
                         sb_HTML.AppendLine("</Ul>")
@@ -157,7 +157,7 @@ Partial Public Class Radiology_ResultEntryForm
                         sb_HTML.AppendLine("<Ul>")
                     End If
                     For Each dtrow As DataRow In dtDocs.Rows
-                        sb_HTML.AppendLine("<li><a href='javascript:void(0)' onclick=""javascript:InsertContrastAgent('" & dtrow("pdc_desc") & "','" & dtrow("pd_Code") & "');"">" & HighlightFilter(dtrow("pdc_desc").ToString(), paramData("sFilter").Replace("'", "''"), paramData("sFilter")) & "</a></li>")
+                        sb_HTML.AppendLine("<li><a href='javascript:void(0)' onclick=""javascript:InsertContrastAgent('" & ScriptText(dtrow("pdc_desc")) & "','" & ScriptText(dtrow("pd_Code")) & "');"">" & HighlightFilter(dtrow("pdc_desc").ToString(), paramData("sFilter").Replace("'", "''"), paramData("sFilter")) & "</a></li>")
                     Next
                     If dtDocs.Rows.Count > 0 Then
                         sb_HTML.AppendLine("</Ul>")
@@ -171,7 +171,7 @@ Partial Public Class Radiology_ResultEntryForm
                         sb_HTML.AppendLine("<Ul>")
                     End If
                     For Each dtrow As DataRow In dtDocs.Rows
-                        sb_HTML.AppendLine("<li><a href='javascript:void(0)' onclick=""javascript:InsertFilimDetails('" & dtrow("flc_desc") & "','" & dtrow("fl_Code") & "');"">" & HighlightFilter(dtrow("flc_desc").ToString(), paramData("sFilter").Replace("'", "''"), paramData("sFilter")) & "</a></li>")
+                        sb_HTML.AppendLine("<li><a href='javascript:void(0)' onclick=""javascript:InsertFilimDetails('" & ScriptText(dtrow("flc_desc")) & "','" & ScriptText(dtrow("fl_Code")) & "');"">" & HighlightFilter(dtrow("flc_desc").ToString(), paramData("sFilter").Replace("'", "''"), paramData("sFilter")) & "</a></li>")
                     Next
                     If dtDocs.Rows.Count > 0 Then
                         sb_HTML.AppendLine("</Ul>")
@@ -185,7 +185,7 @@ Partial Public Class Radiology_ResultEntryForm
                         sb_HTML.AppendLine("<ul>")
                     End If
                     For Each dtrow As DataRow In dtDocs.Rows
-                        sb_HTML.AppendLine("<li><li><a href=""javascript:void(0)"" onclick=""javascript:InsertAnaesthesiaType('" & dtrow("ANC_DESC") & "','" & dtrow("AN_CODE") & "');"">" & HighlightFilter(dtrow("ANC_DESC").ToString(), paramData("sFilter"), paramData("sFilter")) & "</a></li>")
+                        sb_HTML.AppendLine("<li><a href=""javascript:void(0)"" onclick=""javascript:InsertAnaesthesiaType('" & ScriptText(dtrow("ANC_DESC")) & "','" & ScriptText(dtrow("AN_CODE")) & "');"">" & HighlightFilter(dtrow("ANC_DESC").ToString(), paramData("sFilter"), paramData("sFilter")) & "</a></li>")
                     Next
                     If dtDocs.Rows.Count > 0 Then
                         sb_HTML.AppendLine("</ul>")
@@ -198,7 +198,7 @@ Partial Public Class Radiology_ResultEntryForm
                     If dtDocs.Rows.Count > 0 Then
                         sb_HTML.AppendLine("<ul>")
                         For Each dtrow As DataRow In dtDocs.Rows
-                            sb_HTML.AppendLine("<li><li><a href=""javascript:void(0)"" onclick=""javascript:InsertMedicines('" & dtrow("ITEMCODE") & "','" & dtrow("ITEMNAME") & "');"">" & HighlightFilter(dtrow("ITEMNAME").ToString(), paramData("sFilter"), paramData("sFilter")) & "</a></li>")
+                            sb_HTML.AppendLine("<li><a href=""javascript:void(0)"" onclick=""javascript:InsertMedicines('" & ScriptText(dtrow("ITEMCODE")) & "','" & ScriptText(dtrow("ITEMNAME")) & "');"">" & HighlightFilter(dtrow("ITEMNAME").ToString(), paramData("sFilter"), paramData("sFilter")) & "</a></li>")
                         Next
                         sb_HTML.AppendLine("</ul>")
                     Else
@@ -214,7 +214,7 @@ Partial Public Class Radiology_ResultEntryForm
                     If dtDocs.Rows.Count > 0 Then
                         sb_HTML.AppendLine("<ul>")
                         For Each dtrow As DataRow In dtDocs.Rows
-                            sb_HTML.AppendLine("<li><li><a href=""javascript:void(0)"" onclick=""javascript:InsertAnesthesiologists('" & dtrow("DOC_NAME") & "','" & dtrow("DO_CODE") & "');"">" & HighlightFilter(dtrow("DOC_NAME").ToString(), paramData("sFilter"), paramData("sFilter")) & "</a></li>")
+                            sb_HTML.AppendLine("<li><a href=""javascript:void(0)"" onclick=""javascript:InsertAnesthesiologists('" & ScriptText(dtrow("DOC_NAME")) & "','" & ScriptText(dtrow("DO_CODE")) & "');"">" & HighlightFilter(dtrow("DOC_NAME").ToString(), paramData("sFilter"), paramData("sFilter")) & "</a></li>")
                         Next
                         sb_HTML.AppendLine("</ul>")
                     Else
@@ -241,11 +241,16 @@ Partial Public Class Radiology_ResultEntryForm
         Dim lastIndex As Integer = 0
         For Each m As Match In Regex.Matches(text, Regex.Escape(searchText), RegexOptions.IgnoreCase)
             sbResult.Append(HttpUtility.HtmlEncode(text.Substring(lastIndex, m.Index - lastIndex)))
-            sbResult.Append("<span style='color:red'>").Append(HttpUtility.HtmlEncode(shownText)).Append("</span>")
+            sbResult.Append("<span style='color:red'>").Append(HttpUtility.HtmlEncode(m.Value)).Append("</span>")
             lastIndex = m.Index + m.Length
         Next
         sbResult.Append(HttpUtility.HtmlEncode(text.Substring(lastIndex)))
         Return sbResult.ToString()
+    End Function
+
+    ''' <summary>A value as the text of a script string literal inside an inline script attribute.</summary>
+    Private Shared Function ScriptText(ByVal value As Object) As String
+        Return HttpUtility.HtmlAttributeEncode(HttpUtility.JavaScriptStringEncode(value.ToString()))
     End Function
 
     Protected Sub btnLoad_ServerClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnLoad.ServerClick
@@ -283,7 +288,7 @@ Partial Public Class Radiology_ResultEntryForm
                         End If
                     End If
                 Else
-                    ckFormContent.Text = dtFormdata.Rows(0).Item("FORMATEDDATA")
+                    ckFormContent.Text = dtFormdata.Rows(0).Item("FORMATEDDATA").ToString()
                     If IsDBNull(dtFormdata.Rows(0).Item("FORMATEDIMP")) = True Then
                         txtImpression.Text = ""
                     Else

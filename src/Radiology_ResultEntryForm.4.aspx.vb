@@ -78,8 +78,8 @@ Partial Class Radiology_ResultEntryForm
 
                     ' In edit mode, when the entry row's code is already listed, the listed row that
                     ' is not removed is reused and its fields are overwritten below instead of adding a new one.
-                    ' The flag is then cleared so the next add is a plain add. hdnMode is also set
-                    ' and cleared by RptMedication_ItemCommand.
+                    ' The flag is then cleared so the next add is a plain add. The medicine and
+                    ' contrast rows set hdnMode to their own values, "M" and "C".
                     If (dtReportDetails.Select("FL_CODE='" & CType(lastRowdup.FindControl("hidFilimCode"), HtmlInputHidden).Value & "'").Count <> 0) And (hdnMode.Value = "E") Then
                         hdnMode.Value = ""
                         drReportRow = dtReportDetails.Select("FL_CODE='" & CType(lastRowdup.FindControl("hidFilimCode"), HtmlInputHidden).Value & "' AND Removed<>1").FirstOrDefault
@@ -358,10 +358,10 @@ Partial Class Radiology_ResultEntryForm
                     Dim lastRowdup As Control
                     lastRowdup = RptMedication.Controls(RptMedication.Controls.Count - 1).Controls(0)
 
-                    ' Same edit-mode rule as for films: with hdnMode "E" and the code present, the
-                    ' listed row that is not removed is updated in place and the flag is cleared. The flag is shared
-                    ' with rptFilimDetails_ItemCommand.
-                    If (dtReportDetails.Select("ItemCode='" & CType(lastRowdup.FindControl("hidMedicineCode"), HtmlInputHidden).Value & "'").Count <> 0) And (hdnMode.Value = "E") Then
+                    ' Same edit-mode rule as for films: with hdnMode "M" and the code present, the
+                    ' listed row that is not removed is updated in place and the flag is cleared. The films
+                    ' share hdnMode with their own value "E".
+                    If (dtReportDetails.Select("ItemCode='" & CType(lastRowdup.FindControl("hidMedicineCode"), HtmlInputHidden).Value & "'").Count <> 0) And (hdnMode.Value = "M") Then
                         hdnMode.Value = ""
                         drReportRow = dtReportDetails.Select("ItemCode='" & CType(lastRowdup.FindControl("hidMedicineCode"), HtmlInputHidden).Value & "' AND Removed<>1").FirstOrDefault
                     Else
@@ -405,7 +405,7 @@ Partial Class Radiology_ResultEntryForm
                     _genFun.RunScript(Me, "loadTabs();Tab2Selection();", True)
 
                 Case "EditItem"
-                    hdnMode.Value = "E"
+                    hdnMode.Value = "M"
                     Dim EditrptMedication As Repeater = RptMedication
                     dtReportDetails.Clear()
                     For i = 0 To RptMedication.Items.Count - 1
@@ -471,9 +471,8 @@ Partial Class Radiology_ResultEntryForm
 
             End Select
         Catch ex As Exception
-            ' Errors are only logged here. Unlike the film handler, no warning is shown and no tab
-            ' script is sent from this point.
             _genFun.AddToLogFile("Method : " & MethodInfo.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
+            _genFun.RunScript(Me, "ShowError('Warning','Error on add or edit medicine details');loadTabs();Tab2Selection();", True)
         End Try
 
     End Sub

@@ -104,7 +104,7 @@ Partial Class Radiology_ResultEntryForm
         _Filepath = Server.MapPath(".") & "/../Documents/Temp/"
         Dim rootFolder As String = ""
 
-        files = Directory.GetFiles(_Filepath)
+        files = Directory.GetFiles(_Filepath, Request("BmcSlno") & "_*")
         For Each tempFile As String In files
             File.Delete(tempFile)
         Next
@@ -116,7 +116,7 @@ Partial Class Radiology_ResultEntryForm
             fname = FupFname.FileName
 
             Dim SearchOPS() As String = Me.ViewState("sFileTypes").ToString().Split(",")
-            Dim filtertedArray = SearchOPS.Where(Function(value) value.Contains(IO.Path.GetExtension(fname))).Select(Function(value) value)
+            Dim filtertedArray = SearchOPS.Where(Function(value) value.Trim() = IO.Path.GetExtension(fname).ToUpper()).Select(Function(value) value)
 
             If filtertedArray.FirstOrDefault() = "" Then
                 _genFun.RunScript(Me, "ShowError('Warning','Uploaded file type is not allowed');", True)
@@ -149,7 +149,8 @@ Partial Class Radiology_ResultEntryForm
         Dim PatientFileFolder As String = ""
         Dim dicUploadImg As New Dictionary(Of String, String)
         Try
-            If Not IsPlainName(ptno) OrElse Not IsPlainName(bmcslno) OrElse Not IsPlainName(ext) Then
+            If Not IsPlainName(ptno) OrElse Not IsPlainName(bmcslno) OrElse Not IsPlainName(ext) _
+                OrElse Not (New AppsettingsBLL).GetImageFileTypes().ToUpper().Split(",").Any(Function(value) value.Trim() = "." & ext.ToUpper()) Then
                 dicUploadImg.Add("Flag", "Failure")
                 Return dicUploadImg
             End If
@@ -275,10 +276,10 @@ Partial Class Radiology_ResultEntryForm
             response.Close()
         Catch ex As WebException
             Dim response As FtpWebResponse = ex.Response
-            If response.StatusCode = FtpStatusCode.ActionNotTakenFileUnavailable Then
+            If response IsNot Nothing AndAlso response.StatusCode = FtpStatusCode.ActionNotTakenFileUnavailable Then
                 Return True
             End If
-            response.Close()
+            If response IsNot Nothing Then response.Close()
             Dim _genFun As New GenFunction
             _genFun.AddToLogFile("Method : " & System.Reflection.MethodInfo.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
         End Try
@@ -320,6 +321,7 @@ Partial Class Radiology_ResultEntryForm
             requestStream.Close()
 
             Dim response As FtpWebResponse = request.GetResponse
+            response.Close()
 
             Dim fileinfo As FileInfo = New FileInfo(filename)
             If fileinfo.Exists Then
@@ -331,6 +333,7 @@ Partial Class Radiology_ResultEntryForm
 
         Catch ex As WebException
             Dim response As FtpWebResponse = ex.Response
+            If File.Exists(filename) Then File.Delete(filename)
 
             Dim _genFun As New GenFunction
             _genFun.AddToLogFile("Method : " & System.Reflection.MethodInfo.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
@@ -408,16 +411,16 @@ Partial Class Radiology_ResultEntryForm
         Catch ex As WebException
             _genFun.AddToLogFile("Method : " & System.Reflection.MethodInfo.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
             Dim response As FtpWebResponse = ex.Response
-            If response.StatusCode = FtpStatusCode.ActionNotTakenFileUnavailable Then
+            If response IsNot Nothing AndAlso response.StatusCode = FtpStatusCode.ActionNotTakenFileUnavailable Then
                 Dim objRadioBLL As New RadiologyBLL
                 objRadioBLL.DeleteImage(ptno, bmcslno, pdcode, imageName)
                 Return "Success"
             End If
-            response.Close()
+            If response IsNot Nothing Then response.Close()
         Finally
 
         End Try
-        Return "Success"
+        Return "Failure"
     End Function
 
     Private Sub LoadMandatoryFields()

@@ -46,7 +46,7 @@ Partial Public Class Radiology_ResultEntryForm
                         drReportRow("Saved") = 0
                         drReportRow("Removed") = 0
                         dtReportDetails.Rows.Add(drReportRow)
-                    ElseIf hdnMode.Value = "E" Then
+                    ElseIf hdnMode.Value = "C" Then
                         hdnMode.Value = ""
                         drReportRow = dtReportDetails.Select("rcc_contrastpdcode='" & sCode.Replace("'", "''") & "' AND Removed<>1").First()
                     Else
@@ -61,7 +61,7 @@ Partial Public Class Radiology_ResultEntryForm
                     rptContrastDetails.DataSource = dtReportDetails
                     rptContrastDetails.DataBind()
                 Case "EditItem"
-                    hdnMode.Value = "E"
+                    hdnMode.Value = "C"
                     For Each item As RepeaterItem In rptContrastDetails.Items
                         If e.CommandArgument = CType(item.FindControl("hidItemSlno"), HtmlInputHidden).Value Then
                             CType(lastRow.FindControl("txtContrastAgent"), HtmlInputText).Value = CType(item.FindControl("hidContrastName"), HtmlInputHidden).Value

@@ -365,9 +365,10 @@ Partial Class Radiology_ResultEntryForm
                             GenWt = Server.MapPath("../Errorlog/") & "RD" & DateTime.Now.ToString("ddMMyyyyhhmmss") & ".html"
                             If Not System.IO.File.Exists(GenWt) Then
                                 wt = System.IO.File.Create(GenWt)
-
+                            Else
+                                wt = System.IO.File.Open(GenWt, System.IO.FileMode.Append)
                             End If
-                            genline = Trim(dtDetails.Rows(0)("SCANDATA"))
+                            genline = Trim(dtDetails.Rows(0)("SCANDATA").ToString())
                             Dim sw As New StreamWriter(wt)
                             sw.Write(genline)
                             sw.Close()

@@ -67,7 +67,7 @@ Partial Public Class Radiology_ResultEntryForm
 
             If radresult.RadResultChecked = "Y" Then
                 Dim assignedDrs As String = paramData("assigneddrs")
-                If assignedDrs.IndexOf(HttpContext.Current.Session("DoCode")) < 0 Then
+                If ("," & assignedDrs & ",").IndexOf("," & HttpContext.Current.Session("DoCode") & ",") < 0 Then
 
                     If paramData("assigneddrs") <> "" Then
                         paramData("assigneddrs") = paramData("assigneddrs") & ","
@@ -77,7 +77,7 @@ Partial Public Class Radiology_ResultEntryForm
                 End If
             End If
 
-            If paramData("assigneddrs").IndexOf(paramData("RadDoCode")) < 0 Then
+            If ("," & paramData("assigneddrs") & ",").IndexOf("," & paramData("RadDoCode") & ",") < 0 Then
 
                 If paramData("assigneddrs") <> "" Then
                     paramData("assigneddrs") = paramData("assigneddrs") & ","

@@ -12,8 +12,8 @@ Public Class AttachmentTests
         Db.Reset()
     End Sub
 
-    Private Function Upload(ptNo As String, bmcSlno As String) As String
-        Return site.CallMethod("UploadImage", New With {.data = Convert.ToBase64String(Image), .ext = "png", .bmcslno = bmcSlno,
+    Private Function Upload(ptNo As String, bmcSlno As String, Optional ext As String = "png") As String
+        Return site.CallMethod("UploadImage", New With {.data = Convert.ToBase64String(Image), .ext = ext, .bmcslno = bmcSlno,
                                                         .billdate = "15/12/2026 10:00:00 AM", .ptno = ptNo, .pdcode = "RD001"}).GetProperty("Flag").GetString()
     End Function
 
@@ -40,8 +40,9 @@ Public Class AttachmentTests
     End Sub
 
     <Fact>
-    Public Sub ANameWithPathCharactersIsRefused()
+    Public Sub ANameWithPathCharactersOrAFileTypeNotAllowedIsRefused()
         Assert.Equal("Failure", Upload("../PT0001", "B1001"))
+        Assert.Equal("Failure", Upload("PT0001", "B1001", "aspx"))
         Assert.Equal(0, Db.Query("SELECT * FROM radattachment").Rows.Count)
     End Sub
 
@@ -62,6 +63,16 @@ Public Class AttachmentTests
         Assert.Equal("Success", site.CallMethod("DeleteImage", New With {.imageName = "gone.png", .ptno = "PT0001", .bmcslno = "B1001", .pdcode = "RD001"}).GetString())
         Assert.Equal(0, Db.Query("SELECT * FROM radattachment").Rows.Count)
         Assert.Empty(site.Open(StudyA).Rows("rptAttachmants", "hidFilename"))
+    End Sub
+
+    <Fact>
+    Public Sub WhenTheFtpServerRefusesTheLoginNoFileIsLeftAndNoRecordIsLost()
+        Db.Execute("UPDATE scannedfilepath SET SFC_FTPPATHPWD = 'wrong' WHERE PT_NO = 'PT0001'")
+        Assert.Equal("Failure", Upload("PT0001", "B1001"))
+        Assert.Empty(Directory.GetFiles(Path.Combine(Db.TopDir(), "web", "Documents", "Temp"), "B1001_*"))
+        Db.Execute("INSERT INTO radattachment (PT_NO, BMC_SLNO, PD_CODE, RAC_MODULE, RAC_FILENAME, RAC_DATE) VALUES ('PT0001', 'B1001', 'RD001', 'RD', 'kept.png', NOW())")
+        Assert.Equal("Failure", site.CallMethod("DeleteImage", New With {.imageName = "kept.png", .ptno = "PT0001", .bmcslno = "B1001", .pdcode = "RD001"}).GetString())
+        Assert.Equal(1, Db.Query("SELECT * FROM radattachment").Rows.Count)
     End Sub
 
     <Fact>

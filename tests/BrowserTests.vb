@@ -19,10 +19,22 @@ Public Class BrowserTests
         browser.Open("PdCode=RD001&BmcSlno=B1001&bmcCnt=1&PtNo=PT0001")
         browser.Driver.FindElement(By.Id("txtReportNameEdit")).SendKeys("ch")
         browser.WaitFor("$('#divAutoComplete a:visible').length > 0")
-        Assert.Contains("chest PA Normal", browser.Driver.FindElement(By.Id("divAutoComplete")).Text)
+        Assert.Contains("Chest PA Normal", browser.Driver.FindElement(By.Id("divAutoComplete")).Text)
         browser.Driver.FindElement(By.CssSelector("#divAutoComplete a")).Click()
         browser.WaitFor("CKEDITOR.instances.ckFormContent.getData().indexOf('CHEST PA VIEW') >= 0")
         Assert.Equal("1", CStr(browser.Script("return $('#hdnReportId').val();")))
+    End Sub
+
+    <Fact>
+    Public Sub ANameWithQuotesAndMarkupIsPickedAsStored()
+        Db.Execute("UPDATE doctor SET DOC_NAME = 'Radiologist ""Two"" O''Neil <b>x</b>' WHERE DO_CODE = 'D2'")
+        browser.Open("PdCode=RD001&BmcSlno=B1001&bmcCnt=1&PtNo=PT0001")
+        browser.Script("$('#txtRadiolgist').val('');")
+        browser.Driver.FindElement(By.Id("txtRadiolgist")).SendKeys("two")
+        browser.WaitFor("$('#divAutoComplete a:visible').length > 0")
+        browser.Driver.FindElement(By.CssSelector("#divAutoComplete a")).Click()
+        Assert.Equal("Radiologist ""Two"" O'Neil <b>x</b>", CStr(browser.Script("return $('#txtRadiolgist').val();")))
+        Assert.Equal("D2", CStr(browser.Script("return $('#hidRadiologist').val();")))
     End Sub
 
     <Fact>

@@ -16,7 +16,7 @@ Public Class PickerTests
     Public Sub AListShowsTheMatchingRowsWithTheTypedPartMarked()
         Dim html = List(New Site(), New With {.Type = "Radiologist", .sFilter = "two"})
         Assert.Contains("InsertRadiolgist('Radiologist Two','D2');", html)
-        Assert.Contains("Radiologist <span style='color:red'>two</span>", html)
+        Assert.Contains("Radiologist <span style='color:red'>Two</span>", html)
         Assert.DoesNotContain("Radiologist One", html)
     End Sub
 

@@ -134,11 +134,17 @@ End Class
 Public Module Db
     Public Const Connection As String = "Server=127.0.0.1;Port=3406;Database=cas;User ID=cas;Password=cas;SslMode=None;AllowUserVariables=true"
 
-    Public Sub Reset()
+    ''' <summary>The project's top folder, found above the test binaries.</summary>
+    Public Function TopDir() As String
         Dim dir As String = AppContext.BaseDirectory
         Do Until File.Exists(Path.Combine(dir, "db", "schema.sql"))
             dir = Path.GetDirectoryName(dir)
         Loop
+        Return dir
+    End Function
+
+    Public Sub Reset()
+        Dim dir As String = TopDir()
         Execute(File.ReadAllText(Path.Combine(dir, "db", "schema.sql")) & vbLf & File.ReadAllText(Path.Combine(dir, "tests", "data", "sample.sql")))
     End Sub
 
