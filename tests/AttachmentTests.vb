@@ -17,6 +17,10 @@ Public Class AttachmentTests
                                                         .billdate = "15/12/2026 10:00:00 AM", .ptno = ptNo, .pdcode = "RD001"}).GetProperty("Flag").GetString()
     End Function
 
+    Private Function Delete(imageName As String) As String
+        Return site.CallMethod("DeleteImage", New With {.imageName = imageName, .ptno = "PT0001", .bmcslno = "B1001", .pdcode = "RD001"}).GetString()
+    End Function
+
     Private Function Status(url As String) As Integer
         Return CInt(site.Http.GetAsync(url).Result.StatusCode)
     End Function
@@ -32,7 +36,7 @@ Public Class AttachmentTests
         Assert.All(links, Sub(link) Assert.Equal(Image, site.Http.GetByteArrayAsync(link).Result))
 
         Dim name = page.Rows("rptAttachmants", "hidFilename")(0)
-        Assert.Equal("Success", site.CallMethod("DeleteImage", New With {.imageName = name, .ptno = "PT0001", .bmcslno = "B1001", .pdcode = "RD001"}).GetString())
+        Assert.Equal("Success", Delete(name))
         Assert.Equal(404, Status(links(0)))
         page = site.PostBack(site.Open(StudyA), "btnUpload")
         Assert.Equal({links(1)}, page.Rows("rptAttachmants", "hidPath"))
@@ -60,7 +64,7 @@ Public Class AttachmentTests
     Public Sub DeletingAFileAlreadyGoneRemovesItsRecord()
         Db.Execute("INSERT INTO radattachment (PT_NO, BMC_SLNO, PD_CODE, RAC_MODULE, RAC_FILENAME, RAC_DATE) VALUES ('PT0001', 'B1001', 'RD001', 'RD', 'gone.png', NOW())")
         Assert.Equal({"gone.png"}, site.Open(StudyA).Rows("rptAttachmants", "hidFilename"))
-        Assert.Equal("Success", site.CallMethod("DeleteImage", New With {.imageName = "gone.png", .ptno = "PT0001", .bmcslno = "B1001", .pdcode = "RD001"}).GetString())
+        Assert.Equal("Success", Delete("gone.png"))
         Assert.Equal(0, Db.Query("SELECT * FROM radattachment").Rows.Count)
         Assert.Empty(site.Open(StudyA).Rows("rptAttachmants", "hidFilename"))
     End Sub
@@ -71,7 +75,7 @@ Public Class AttachmentTests
         Assert.Equal("Failure", Upload("PT0001", "B1001"))
         Assert.Empty(Directory.GetFiles(Path.Combine(Db.TopDir(), "web", "Documents", "Temp"), "B1001_*"))
         Db.Execute("INSERT INTO radattachment (PT_NO, BMC_SLNO, PD_CODE, RAC_MODULE, RAC_FILENAME, RAC_DATE) VALUES ('PT0001', 'B1001', 'RD001', 'RD', 'kept.png', NOW())")
-        Assert.Equal("Failure", site.CallMethod("DeleteImage", New With {.imageName = "kept.png", .ptno = "PT0001", .bmcslno = "B1001", .pdcode = "RD001"}).GetString())
+        Assert.Equal("Failure", Delete("kept.png"))
         Assert.Equal(1, Db.Query("SELECT * FROM radattachment").Rows.Count)
     End Sub
 
