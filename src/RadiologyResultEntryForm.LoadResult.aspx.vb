@@ -506,4 +506,11 @@ Partial Class Radiology_ResultEntryForm
         Finally
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Turns a report or impression stored as RTF into HTML for the editors.
+    ''' </summary>
+    Private Function ConvertRtfToText(ByVal rtfText As String, ByVal withHeader As Boolean, ByVal withFooter As Boolean) As String
+        Return RtfPipe.Rtf.ToHtml(rtfText)
+    End Function
 End Class

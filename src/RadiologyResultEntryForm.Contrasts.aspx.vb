@@ -7,13 +7,6 @@ Partial Public Class Radiology_ResultEntryForm
     Inherits System.Web.UI.Page
 
     ''' <summary>
-    ''' Turns a report or impression stored as RTF into HTML for the editors.
-    ''' </summary>
-    Private Function ConvertRtfToText(ByVal rtfText As String, ByVal withHeader As Boolean, ByVal withFooter As Boolean) As String
-        Return RtfPipe.Rtf.ToHtml(rtfText)
-    End Function
-
-    ''' <summary>
     ''' Add, edit, delete and clear for the contrast agent rows, the same flow as the film rows: the
     ''' list is rebuilt from the repeater's hidden fields on every command, and a saved row that is
     ''' deleted stays in the list, hidden, with Removed=1.
