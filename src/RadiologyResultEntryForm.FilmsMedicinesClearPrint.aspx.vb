@@ -36,10 +36,7 @@ Partial Class Radiology_ResultEntryForm
         Dim i As Integer
 
         Try
-            Dim x As String
-            x = e.CommandName
-
-            Select Case x
+            Select Case e.CommandName
                 Case "AddRow"
 
                     Dim lastRow As System.Web.UI.Control
@@ -120,14 +117,13 @@ Partial Class Radiology_ResultEntryForm
                     _genFun.RunScript(Me, "$('#rptFilimDetails_txtFilim').focus();", True)
                 Case "EditItem"
                     hdnMode.Value = "E"
-                    Dim EditrptFilimDetails As Repeater = rptFilimDetails
                     dtReportDetails.Clear()
                     For i = 0 To rptFilimDetails.Items.Count - 1
                         ' CommandArgument is matched against each item's hidItemSlno. The match's
                         ' values are copied into the entry row, and the film box is disabled so
                         ' only the counts can change before AddRow stores them back under the same
                         ' code.
-                        If e.CommandArgument = CType(EditrptFilimDetails.Items(i).FindControl("hidItemSlno"), HtmlInputHidden).Value Then
+                        If e.CommandArgument = CType(rptFilimDetails.Items(i).FindControl("hidItemSlno"), HtmlInputHidden).Value Then
                             Dim lastRows As Control
                             lastRows = rptFilimDetails.Controls(rptFilimDetails.Controls.Count - 1).Controls(0)
                             CType(lastRows.FindControl("txtFilim"), HtmlInputText).Value = CType(rptFilimDetails.Items(i).FindControl("hidFilimName"), HtmlInputHidden).Value
@@ -138,34 +134,30 @@ Partial Class Radiology_ResultEntryForm
                             lastRows = Nothing
                         End If
                     Next
-                    EditrptFilimDetails = Nothing
                 Case "DeleteItem"
-                    Dim DeleterptFilimDetails As Repeater = rptFilimDetails
                     dtReportDetails.Clear()
                     For i = 0 To rptFilimDetails.Items.Count - 1
                         ' A row is dropped only when it is the target and its Saved value is not
                         ' 1. A saved target is kept with Removed=1, and ItemDataBound then hides
                         ' it. CDbl needs hidSaved to hold a number.
-                        If e.CommandArgument <> CType(DeleterptFilimDetails.Items(i).FindControl("hidItemSlno"), HtmlInputHidden).Value Or CDbl(CType(DeleterptFilimDetails.Items(i).FindControl("hidSaved"), HtmlInputHidden).Value) = 1 Then
+                        If e.CommandArgument <> CType(rptFilimDetails.Items(i).FindControl("hidItemSlno"), HtmlInputHidden).Value Or CDbl(CType(rptFilimDetails.Items(i).FindControl("hidSaved"), HtmlInputHidden).Value) = 1 Then
                             drReportRow = dtReportDetails.NewRow()
-                            drReportRow("FLC_DESC") = CType(DeleterptFilimDetails.Items(i).FindControl("hidFilimName"), HtmlInputHidden).Value
-                            drReportRow("FL_CODE") = CType(DeleterptFilimDetails.Items(i).FindControl("hidFilimCode"), HtmlInputHidden).Value
-                            drReportRow("FLN_USED") = CType(DeleterptFilimDetails.Items(i).FindControl("hidFilimUsed"), HtmlInputHidden).Value
-                            drReportRow("FLN_WASTED") = CType(DeleterptFilimDetails.Items(i).FindControl("hidFilimWasted"), HtmlInputHidden).Value
-                            drReportRow("Saved") = CType(DeleterptFilimDetails.Items(i).FindControl("hidSaved"), HtmlInputHidden).Value
-                            If e.CommandArgument = CType(DeleterptFilimDetails.Items(i).FindControl("hidItemSlno"), HtmlInputHidden).Value Then
+                            drReportRow("FLC_DESC") = CType(rptFilimDetails.Items(i).FindControl("hidFilimName"), HtmlInputHidden).Value
+                            drReportRow("FL_CODE") = CType(rptFilimDetails.Items(i).FindControl("hidFilimCode"), HtmlInputHidden).Value
+                            drReportRow("FLN_USED") = CType(rptFilimDetails.Items(i).FindControl("hidFilimUsed"), HtmlInputHidden).Value
+                            drReportRow("FLN_WASTED") = CType(rptFilimDetails.Items(i).FindControl("hidFilimWasted"), HtmlInputHidden).Value
+                            drReportRow("Saved") = CType(rptFilimDetails.Items(i).FindControl("hidSaved"), HtmlInputHidden).Value
+                            If e.CommandArgument = CType(rptFilimDetails.Items(i).FindControl("hidItemSlno"), HtmlInputHidden).Value Then
                                 drReportRow("Removed") = 1
                             Else
-                                drReportRow("Removed") = CType(DeleterptFilimDetails.Items(i).FindControl("hidRemoved"), HtmlInputHidden).Value
+                                drReportRow("Removed") = CType(rptFilimDetails.Items(i).FindControl("hidRemoved"), HtmlInputHidden).Value
                             End If
-                            drReportRow("Saved") = CType(DeleterptFilimDetails.Items(i).FindControl("hidSaved"), HtmlInputHidden).Value
                             dtReportDetails.Rows.Add(drReportRow)
                         End If
                     Next
                     dtReportDetails.AcceptChanges()
                     rptFilimDetails.DataSource = dtReportDetails
                     rptFilimDetails.DataBind()
-                    DeleterptFilimDetails = Nothing
                 ' Empties the entry row and ends edit mode without rebinding, so the listed rows are untouched.
                 Case "ClearItem"
                     hdnMode.Value = ""
@@ -246,13 +238,11 @@ Partial Class Radiology_ResultEntryForm
     ''' </summary>
     Protected Sub btnPrint_ServerClick(sender As Object, e As EventArgs) Handles btnPrint.ServerClick
         Try
-            Dim tbl As New Table()
             Dim PrintData As String
             PrintData = ""
             Dim Bmcnt() As String
             Dim Bmslno() As String
-            Dim PCcode() As String
-            Dim S1() As Char
+            Dim PDcode() As String
             Dim dtPrint As New DataTable
             dtPrint.Columns.Add("BmcSlno")
             dtPrint.Columns.Add("BmcCnt")
@@ -261,28 +251,17 @@ Partial Class Radiology_ResultEntryForm
             dtPrint.Columns.Add("PdSubCode")
             dtPrint.Columns.Add("REPTYPE")
             dtPrint.Columns.Add("PGCODE")
-            Dim str As String = HidBmcCnt.Value.Trim
-            ReDim S1(0)
-            S1(0) = ","
             ' The hidden fields hold comma-separated lists, and only the first entry of each is
             ' used, with single quotes stripped. For example, "'12','13'" gives "'12'" and then
             ' "12". Split on an empty string returns one empty element, so index 0 always exists.
-            Bmcnt = str.Split(S1)
-            Dim str1 As String = HidBmcSlno.Value.Trim
-            ReDim S1(0)
-            S1(0) = ","
-            Bmslno = str1.Split(S1)
-
-            Dim str2 As String = HidPD_CODE.Value.Trim
-            ReDim S1(0)
-            S1(0) = ","
-            PCcode = str2.Split(S1)
-            Dim TotalCount As Double = Val(ViewState("TotalCount"))
+            Bmcnt = HidBmcCnt.Value.Trim.Split(","c)
+            Bmslno = HidBmcSlno.Value.Trim.Split(","c)
+            PDcode = HidPD_CODE.Value.Trim.Split(","c)
             Dim dRow As DataRow = dtPrint.NewRow()
             dRow("BmcSlno") = Bmslno(0).Replace("'", "")
             dRow("BmcCnt") = Bmcnt(0).Replace("'", "")
             dRow("BmNo") = DivBillNo.InnerText.Trim()
-            dRow("PdCode") = PCcode(0).Replace("'", "")
+            dRow("PdCode") = PDcode(0).Replace("'", "")
             ' PdSubCode takes the whole trimmed HidPD_CODE text, commas and quotes included, while
             ' PdCode takes only its first entry.
             dRow("PdSubCode") = HidPD_CODE.Value.Trim
@@ -323,10 +302,7 @@ Partial Class Radiology_ResultEntryForm
         Dim i As Integer
 
         Try
-            Dim x As String
-            x = e.CommandName
-
-            Select Case x
+            Select Case e.CommandName
                 Case "AddRow"
 
                     Dim lastRow As System.Web.UI.Control
@@ -406,16 +382,15 @@ Partial Class Radiology_ResultEntryForm
 
                 Case "EditItem"
                     hdnMode.Value = "M"
-                    Dim EditrptMedication As Repeater = RptMedication
                     dtReportDetails.Clear()
                     For i = 0 To RptMedication.Items.Count - 1
-                        If e.CommandArgument = CType(EditrptMedication.Items(i).FindControl("hidItemSlno"), HtmlInputHidden).Value Then
+                        If e.CommandArgument = CType(RptMedication.Items(i).FindControl("hidItemSlno"), HtmlInputHidden).Value Then
                             Dim lastRows As Control
                             lastRows = RptMedication.Controls(RptMedication.Controls.Count - 1).Controls(0)
                             CType(lastRows.FindControl("txtMedicineName"), HtmlInputText).Value = CType(RptMedication.Items(i).FindControl("hidITMedicineName"), HtmlInputHidden).Value
                             CType(lastRows.FindControl("hidMedicineCode"), HtmlInputHidden).Value = CType(RptMedication.Items(i).FindControl("hidITMedicineCode"), HtmlInputHidden).Value
                             CType(lastRows.FindControl("txtMedremarks"), HtmlTextArea).Value = CType(RptMedication.Items(i).FindControl("hidItRemarks"), HtmlInputHidden).Value.Trim
-                            CType(lastRows.FindControl("chkMedGiven"), HtmlInputCheckBox).Checked = CType(IIf(CType(RptMedication.Items(i).FindControl("chkITMedGiven"), HtmlInputCheckBox).Checked = True, "true", "false"), Boolean)
+                            CType(lastRows.FindControl("chkMedGiven"), HtmlInputCheckBox).Checked = CType(RptMedication.Items(i).FindControl("chkITMedGiven"), HtmlInputCheckBox).Checked
 
                             CType(lastRows.FindControl("txtMedicineName"), HtmlInputText).Disabled = True
                             lastRows = Nothing
@@ -423,36 +398,33 @@ Partial Class Radiology_ResultEntryForm
                         End If
 
                     Next
-                    EditrptMedication = Nothing
 
                     _genFun.RunScript(Me, "loadTabs();Tab2Selection();", True)
                 Case "DeleteItem"
-                    Dim DeleterptMedication As Repeater = RptMedication
                     dtReportDetails.Clear()
                     For i = 0 To RptMedication.Items.Count - 1
                         ' Same rule as for films: an unsaved target row is dropped, while a saved
                         ' one is kept with Removed=1 and hidden on bind.
-                        If e.CommandArgument <> CType(DeleterptMedication.Items(i).FindControl("hidItemSlno"), HtmlInputHidden).Value Or CDbl(CType(DeleterptMedication.Items(i).FindControl("hidSaved"), HtmlInputHidden).Value) = 1 Then
+                        If e.CommandArgument <> CType(RptMedication.Items(i).FindControl("hidItemSlno"), HtmlInputHidden).Value Or CDbl(CType(RptMedication.Items(i).FindControl("hidSaved"), HtmlInputHidden).Value) = 1 Then
                             drReportRow = dtReportDetails.NewRow()
-                            drReportRow("ItemName") = CType(DeleterptMedication.Items(i).FindControl("hidITMedicineName"), HtmlInputHidden).Value
-                            drReportRow("ItemCode") = CType(DeleterptMedication.Items(i).FindControl("hidITMedicineCode"), HtmlInputHidden).Value
-                            drReportRow("ItemRemarks") = CType(DeleterptMedication.Items(i).FindControl("hidItRemarks"), HtmlInputHidden).Value
-                            drReportRow("ITChecked") = IIf(CType(DeleterptMedication.Items(i).FindControl("chkITMedGiven"), HtmlInputCheckBox).Checked = True, "Y", "N")
-                            drReportRow("Saved") = CType(DeleterptMedication.Items(i).FindControl("hidSaved"), HtmlInputHidden).Value
+                            drReportRow("ItemName") = CType(RptMedication.Items(i).FindControl("hidITMedicineName"), HtmlInputHidden).Value
+                            drReportRow("ItemCode") = CType(RptMedication.Items(i).FindControl("hidITMedicineCode"), HtmlInputHidden).Value
+                            drReportRow("ItemRemarks") = CType(RptMedication.Items(i).FindControl("hidItRemarks"), HtmlInputHidden).Value
+                            drReportRow("ITChecked") = IIf(CType(RptMedication.Items(i).FindControl("chkITMedGiven"), HtmlInputCheckBox).Checked = True, "Y", "N")
+                            drReportRow("Saved") = CType(RptMedication.Items(i).FindControl("hidSaved"), HtmlInputHidden).Value
 
-                            If e.CommandArgument = CType(DeleterptMedication.Items(i).FindControl("hidItemSlno"), HtmlInputHidden).Value Then
+                            If e.CommandArgument = CType(RptMedication.Items(i).FindControl("hidItemSlno"), HtmlInputHidden).Value Then
                                 drReportRow("Removed") = 1
                             Else
-                                drReportRow("Removed") = CType(DeleterptMedication.Items(i).FindControl("hidRemoved"), HtmlInputHidden).Value
+                                drReportRow("Removed") = CType(RptMedication.Items(i).FindControl("hidRemoved"), HtmlInputHidden).Value
                             End If
-                            drReportRow("RMN_SLNO") = CType(DeleterptMedication.Items(i).FindControl("hidrmnslno"), HtmlInputHidden).Value
+                            drReportRow("RMN_SLNO") = CType(RptMedication.Items(i).FindControl("hidrmnslno"), HtmlInputHidden).Value
                             dtReportDetails.Rows.Add(drReportRow)
                         End If
                     Next
                     dtReportDetails.AcceptChanges()
                     RptMedication.DataSource = dtReportDetails
                     RptMedication.DataBind()
-                    DeleterptMedication = Nothing
                     _genFun.RunScript(Me, "loadTabs();Tab2Selection();", True)
                 Case "ClearItem"
                     hdnMode.Value = ""
