@@ -34,14 +34,11 @@ Partial Class Radiology_ResultEntryForm
         Try
             Dim StrBmcCnt, StrBmcSlno As String
             Dim dtDetails As DataTable
-            Dim dtDateils1 As New DataTable
-            Dim MLCdtls As New DataTable
-            Dim StrPDCcode, StrPtNo, strScanNo, interage, strPtName As String
+            Dim StrPDCcode, strScanNo, interage, strPtName As String
             StrBmcSlno = BmcSlno.Trim
             StrBmcCnt = bmccnt.Trim
             StrPDCcode = pdcode.Trim
             strScanNo = Trim(scanNo)
-            StrPtNo = ptno.Trim
             strPtName = ""
             interage = ""
             ' The trimmed keys are kept in hidden fields so the page carries the same bill serial,
@@ -49,9 +46,6 @@ Partial Class Radiology_ResultEntryForm
             HidBmcSlno.Value = StrBmcSlno
             HidBmcCnt.Value = StrBmcCnt
             HidPD_CODE.Value = StrPDCcode
-            dtDetails = New DataTable
-
-            dtDetails.Clear()
             ' Radiologist and equipment come from the booking first. The saved-result path
             ' overwrites them with the values stored against the scan.
             dtDetails = _RadiologyBll.GetRadiologyBookingDetails(StrBmcSlno, StrBmcCnt, StrPDCcode)
@@ -92,7 +86,7 @@ Partial Class Radiology_ResultEntryForm
                     ' which the Replace collapses. Example: "Mr." and "NAME" give "Mr.. NAME",
                     ' shown as "Mr. Name" after proper-casing.
                     strPtName = dtDetails.Rows(0)("sac_alias") & ". " & dtDetails.Rows(0)("PTC_NAME")
-                    DivPtName.InnerText = StrConv(strPtName.ToString().Replace("..", "."), vbProperCase)
+                    DivPtName.InnerText = StrConv(strPtName.Replace("..", "."), vbProperCase)
                     hidPtcName.Value = dtDetails.Rows(0)("PTC_NAME")
                     hidSalutation.Value = dtDetails.Rows(0)("sa_code")
                     hidpgCode.Value = dtDetails.Rows(0)("PG_CODE")
@@ -105,10 +99,6 @@ Partial Class Radiology_ResultEntryForm
                     HidBillDate.Value = CDate(dtDetails.Rows(0)("bmd_date")).ToString("dd/MM/yyyy hh:mm:ss tt", CultureInfo.InvariantCulture)
                     DivBillNo.InnerText = dtDetails.Rows(0)("bm_no")
                     DivDoctor.InnerText = "Dr. " & dtDetails.Rows(0)("DOC_NAME")
-                    Dim year, month, dayage As Integer
-                    year = 0
-                    month = 0
-                    dayage = 0
 
                     ' The age text is built from the non-null, non-zero parts in year, month, day
                     ' order. Example: year 2, month 3, day 0 gives "2Y 3M ", so DivGenderAge shows
@@ -116,10 +106,6 @@ Partial Class Radiology_ResultEntryForm
                     If Not IsDBNull(dtDetails.Rows(0)("PTN_YEARAGE")) Then
                         If dtDetails.Rows(0)("PTN_YEARAGE") > 0 Then
 
-                            If interage <> "" Then
-                                interage = interage & ""
-
-                            End If
                             interage = interage & dtDetails.Rows(0)("PTN_YEARAGE").ToString & "Y "
                             hidYearAge.Value = Val(dtDetails.Rows(0)("PTN_YEARAGE"))
 
@@ -127,9 +113,6 @@ Partial Class Radiology_ResultEntryForm
                     End If
                     If Not IsDBNull(dtDetails.Rows(0)("PTN_MONTHAGE")) Then
                         If dtDetails.Rows(0)("PTN_MONTHAGE") > 0 Then
-                            If interage <> "" Then
-                                interage = interage & ""
-                            End If
                             interage = interage & dtDetails.Rows(0)("PTN_MONTHAGE").ToString & "M "
 
                             hidMothAge.Value = Val(dtDetails.Rows(0)("PTN_MONTHAGE"))
@@ -137,9 +120,6 @@ Partial Class Radiology_ResultEntryForm
                     End If
                     If Not IsDBNull(dtDetails.Rows(0)("PTN_DAYAGE")) Then
                         If dtDetails.Rows(0)("PTN_DAYAGE") > 0 Then
-                            If interage <> "" Then
-                                interage = interage & ""
-                            End If
                             interage = interage & dtDetails.Rows(0)("PTN_DAYAGE").ToString & "D "
                             hidDayAge.Value = Val(dtDetails.Rows(0)("PTN_DAYAGE"))
                         End If
@@ -279,35 +259,22 @@ Partial Class Radiology_ResultEntryForm
                     ' IIf keeps a null alias out of the & join, where a DBNull operand would throw
                     ' and send the whole load to the catch block.
                     strPtName = (IIf(IsDBNull(dtDetails.Rows(0)("sac_alias")), ". ", dtDetails.Rows(0)("sac_alias"))) & ". " & dtDetails.Rows(0)("PTC_PTNAME")
-                    DivPtName.InnerText = StrConv(strPtName.ToString().Replace("..", "."), vbProperCase)
+                    DivPtName.InnerText = StrConv(strPtName.Replace("..", "."), vbProperCase)
                     hidPtcName.Value = dtDetails.Rows(0)("PTC_PTNAME")
                     hidSalutation.Value = IIf(IsDBNull(dtDetails.Rows(0)("sa_code")), "", dtDetails.Rows(0)("sa_code"))
                     DivBillDate.InnerText = CDate(dtDetails.Rows(0)("bmd_date")).ToString("dd/MM/yyyy", CultureInfo.InvariantCulture)
                     HidBillDate.Value = CDate(dtDetails.Rows(0)("bmd_date")).ToString("dd/MM/yyyy hh:mm:ss tt", CultureInfo.InvariantCulture)
                     DivBillNo.InnerText = dtDetails.Rows(0)("bm_no")
                     DivDoctor.InnerText = "Dr. " & dtDetails.Rows(0)("DOC_NAME")
-                    Dim year, month, dayage As Integer
-                    year = 0
-                    month = 0
-                    dayage = 0
                     If Not IsDBNull(dtDetails.Rows(0)("PTN_YEARAGE")) AndAlso dtDetails.Rows(0)("PTN_YEARAGE") > 0 Then
-                        If interage <> "" Then
-                            interage = interage & ""
-                        End If
                         interage = interage & dtDetails.Rows(0)("PTN_YEARAGE").ToString & "Y "
                         hidYearAge.Value = Val(dtDetails.Rows(0)("PTN_YEARAGE"))
                     End If
                     If Not IsDBNull(dtDetails.Rows(0)("PTN_MONTHAGE")) AndAlso dtDetails.Rows(0)("PTN_MONTHAGE") > 0 Then
-                        If interage <> "" Then
-                            interage = interage & ""
-                        End If
                         interage = interage & dtDetails.Rows(0)("PTN_MONTHAGE").ToString & "M "
                         hidMothAge.Value = Val(dtDetails.Rows(0)("PTN_MONTHAGE"))
                     End If
                     If Not IsDBNull(dtDetails.Rows(0)("PTN_DAYAGE")) AndAlso dtDetails.Rows(0)("PTN_DAYAGE") > 0 Then
-                        If interage <> "" Then
-                            interage = interage & ""
-                        End If
                         interage = interage & dtDetails.Rows(0)("PTN_DAYAGE").ToString & "D "
                         hidDayAge.Value = Val(dtDetails.Rows(0)("PTN_DAYAGE"))
                     End If
@@ -353,9 +320,6 @@ Partial Class Radiology_ResultEntryForm
                         ' ddMMyyyyhhmmss + ".html". The hour is 12-hour and the name has no AM/PM
                         ' part.
                         GenFileCreate = ConfigurationManager.AppSettings("LogGenFile")
-                        If IsNothing(GenFileCreate) Then
-                            GenFileCreate = 0
-                        End If
                         If GenFileCreate = 1 Then
 
 
@@ -455,7 +419,7 @@ Partial Class Radiology_ResultEntryForm
 
                     If Not IsDBNull(dtDetails.Rows(0)("SRC_ANAESTHESIA")) Then
                         ' Only "Y" ticks the box; any other stored value clears it.
-                        chkAnaesReq.Checked = If(dtDetails.Rows(0)("SRC_ANAESTHESIA") = "Y", True, False)
+                        chkAnaesReq.Checked = dtDetails.Rows(0)("SRC_ANAESTHESIA") = "Y"
                     Else
                         chkAnaesReq.Checked = False
                     End If
@@ -503,7 +467,6 @@ Partial Class Radiology_ResultEntryForm
             ' warning. Controls filled before the failure keep their values.
             _genFun.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod.Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
             _genFun.RunScript(Me, "ShowError('Warning','Error on load radiology result');", True)
-        Finally
         End Try
     End Sub
 
