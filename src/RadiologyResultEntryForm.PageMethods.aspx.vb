@@ -11,7 +11,6 @@ Partial Public Class Radiology_ResultEntryForm
         Dim gn As New GenFunction
         Try
             Dim objBLL As New Cylaza.Mediware.CAS.Domain.RadiologyBLL
-            Dim dt As DataTable = New DataTable()
             Dim radresult As New Cylaza.Mediware.CAS.Core.RadiologyResultMainDTO
 
             If IsNothing(HttpContext.Current.Session("UserCode")) = True Then
@@ -104,7 +103,6 @@ Partial Public Class Radiology_ResultEntryForm
         Try
             Dim strData As New System.Text.StringBuilder
             Dim dt As New DataTable
-            Dim objDocBLL As New Cylaza.Mediware.CAS.Domain.DoctorBLL
             Dim objRadBLL As New Cylaza.Mediware.CAS.Domain.RadiologyBLL
             Dim resultDrs As New DataTable
             dt = objRadBLL.GetAssignStudy(bmcslno.Replace("'", "''").Replace(",", "','"), bmccnt.Replace("'", "''").Replace(",", "','"), pdcode.Replace("'", "''").Replace(",", "','"), "")
@@ -192,9 +190,7 @@ Partial Public Class Radiology_ResultEntryForm
         Try
             Dim strData As New System.Text.StringBuilder
             Dim dt As New DataTable
-            Dim objDocBLL As New Cylaza.Mediware.CAS.Domain.DoctorBLL
             Dim objRadBLL As New Cylaza.Mediware.CAS.Domain.RadiologyBLL
-            Dim dt1 As New DataTable
             Dim whcls As String = ""
             If Val(scanno) > 0 Then
                 whcls = "AND scanResult.PT_NO='" & ptno.Replace("'", "''") & "' AND nvl(scanResult.SCAN_CHECKED,'N')='Y' and scan_no<>" & Val(scanno).ToString(System.Globalization.CultureInfo.InvariantCulture) & ""
@@ -250,8 +246,6 @@ Partial Public Class Radiology_ResultEntryForm
     <WebMethod()> _
     Public Shared Function CheckLock(paramData As System.Collections.Generic.Dictionary(Of String, String)) As String
         Dim objBLL As New Cylaza.Mediware.CAS.Domain.RadiologyBLL
-        Dim dt As New DataTable
-        Dim rtnValue As String = ""
         Dim gn As New GenFunction
         Try
             Dim lockstatus As Boolean = objBLL.CheckResultLock(paramData("pdCode"), paramData("bmcSlno"), paramData("bmcCnt"))
@@ -262,8 +256,7 @@ Partial Public Class Radiology_ResultEntryForm
             End If
 
         Catch ex As Exception
-            Dim gn1 As New GenFunction
-            gn1.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
+            gn.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
             Return "F"
         End Try
 
@@ -275,10 +268,7 @@ Partial Public Class Radiology_ResultEntryForm
         Try
             Dim strData As New System.Text.StringBuilder
             Dim dt As New DataTable
-            Dim objDocBLL As New Cylaza.Mediware.CAS.Domain.DoctorBLL
             Dim objRadBLL As New Cylaza.Mediware.CAS.Domain.RadiologyBLL
-            Dim resultDrs As New DataTable
-            Dim logsubDot As String = ""
             Dim cond_date As Date
             If LogDate <> "" Then
                 gn.ConvertToDate(LogDate, cond_date, "dd/MM/yyyy hh:mm:ss tt")
