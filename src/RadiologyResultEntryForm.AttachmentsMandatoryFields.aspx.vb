@@ -28,7 +28,7 @@ Partial Class Radiology_ResultEntryForm
 
             Dim _dtScanpath As DataTable
 
-            Dim objOtpBLL As New RadiologyBLL
+            Dim objRadioBLL As New RadiologyBLL
             Dim objBLLPaitent As New PatientFileBLL
             _dtScanpath = objBLLPaitent.GetScannedFilePath(Request("PtNo").Trim())
 
@@ -71,7 +71,7 @@ Partial Class Radiology_ResultEntryForm
             Dim httpPath As String = WebPath & PatientFilefolderpath
 
             Dim _dtImage As DataTable
-            _dtImage = objOtpBLL.GetUploadedData(Request("PtNo").Trim(), Request("PdCode").Trim(), "RD", "")
+            _dtImage = objRadioBLL.GetUploadedData(Request("PtNo").Trim(), Request("PdCode").Trim(), "RD", "")
 
             Dim _drImage As DataRow
 
@@ -102,7 +102,6 @@ Partial Class Radiology_ResultEntryForm
         Dim files() As String
         Dim _Filepath As String
         _Filepath = Server.MapPath(".") & "/../Documents/Temp/"
-        Dim rootFolder As String = ""
 
         files = Directory.GetFiles(_Filepath, Request("BmcSlno") & "_*")
         For Each tempFile As String In files
@@ -116,7 +115,7 @@ Partial Class Radiology_ResultEntryForm
             fname = FupFname.FileName
 
             Dim SearchOPS() As String = Me.ViewState("sFileTypes").ToString().Split(",")
-            Dim filtertedArray = SearchOPS.Where(Function(value) value.Trim() = IO.Path.GetExtension(fname).ToUpper()).Select(Function(value) value)
+            Dim filtertedArray = SearchOPS.Where(Function(value) value.Trim() = IO.Path.GetExtension(fname).ToUpper())
 
             If filtertedArray.FirstOrDefault() = "" Then
                 _genFun.RunScript(Me, "ShowError('Warning','Uploaded file type is not allowed');", True)
@@ -226,13 +225,13 @@ Partial Class Radiology_ResultEntryForm
                     If imageuploaded Then
 
                         Dim _RadioAttachMentDTO As New RadiologyAttachmentDTO
-                        _RadioAttachMentDTO.PdCode = pdcode.Trim.ToString()
-                        _RadioAttachMentDTO.Ptno = ptno.Trim().ToString()
-                        _RadioAttachMentDTO.BmcSlno = bmcslno.Trim().ToString()
+                        _RadioAttachMentDTO.PdCode = pdcode.Trim()
+                        _RadioAttachMentDTO.Ptno = ptno.Trim()
+                        _RadioAttachMentDTO.BmcSlno = bmcslno.Trim()
                         _RadioAttachMentDTO.FileName = FileName & "." & ext
 
-                        Dim objOTDTO As New RadiologyBLL
-                        Dim duplicateImage As Object = objOTDTO.InsertAttachment(_RadioAttachMentDTO, "RD")
+                        Dim objRadioBLL As New RadiologyBLL
+                        Dim duplicateImage As Object = objRadioBLL.InsertAttachment(_RadioAttachMentDTO, "RD")
                         If TypeOf duplicateImage Is Boolean Then
                             If duplicateImage Then
                                 dicUploadImg.Add("Flag", "Success")
@@ -302,11 +301,9 @@ Partial Class Radiology_ResultEntryForm
             request.UseBinary = True
             request.KeepAlive = False
 
-            Dim fsize As Integer
-
             Using fs As FileStream = New FileStream(filename, FileMode.Open)
                 ReDim byt(CInt(fs.Length) - 1)
-                fsize = fs.Read(byt, 0, fs.Length)
+                fs.Read(byt, 0, fs.Length)
                 fs.Flush()
                 fs.Close()
                 fs.Dispose()
@@ -332,7 +329,6 @@ Partial Class Radiology_ResultEntryForm
 
 
         Catch ex As WebException
-            Dim response As FtpWebResponse = ex.Response
             If File.Exists(filename) Then File.Delete(filename)
 
             Dim _genFun As New GenFunction
@@ -402,9 +398,8 @@ Partial Class Radiology_ResultEntryForm
             request.KeepAlive = False
 
             Dim response As FtpWebResponse = request.GetResponse()
-            Dim noofrows As Integer
             Dim objRadioBLL As New RadiologyBLL
-            noofrows = objRadioBLL.DeleteImage(ptno, bmcslno, pdcode, imageName)
+            objRadioBLL.DeleteImage(ptno, bmcslno, pdcode, imageName)
             response.Close()
 
             Return "Success"
@@ -417,8 +412,6 @@ Partial Class Radiology_ResultEntryForm
                 Return "Success"
             End If
             If response IsNot Nothing Then response.Close()
-        Finally
-
         End Try
         Return "Failure"
     End Function
@@ -451,9 +444,8 @@ Partial Class Radiology_ResultEntryForm
             End If
 
         Catch ex As Exception
-            Dim _genFunc As New GenFunction
-            _genFunc.RunScript(Me, "ShowError('Warning','Failed to load mandatory fields !');", True)
-            _genFunc.AddToLogFile("Method : " & System.Reflection.MethodInfo.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
+            _genFun.RunScript(Me, "ShowError('Warning','Failed to load mandatory fields !');", True)
+            _genFun.AddToLogFile("Method : " & System.Reflection.MethodInfo.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
         End Try
 
 
