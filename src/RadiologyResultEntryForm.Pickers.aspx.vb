@@ -28,8 +28,6 @@ Partial Public Class Radiology_ResultEntryForm
         Dim strFilter As String = ""
         Dim sFinalData As String
         Dim sb_HTML As New StringBuilder
-        sb_HTML.Append("")
-        strFilter = ""
         Try
             If Len(HttpContext.Current.Session("UserCode")) <= 0 Then
                 sb_HTML.AppendLine("<Ul>")
@@ -107,7 +105,7 @@ Partial Public Class Radiology_ResultEntryForm
                     If resultsFilteredByTypeAndCode.Rows.Count > 0 Then
                         For Each dr As DataRow In resultsFilteredByTypeAndCode.Rows
 
-                            sb_HTML.AppendLine("<li><a href=""javascript:InsertForm('" & ScriptText(dr("REPORTNAME")) & "','" & IIf(IsDBNull(dr("FORMID")) = True, "", dr("FORMID")) & "');"">" & HighlightFilter(dr("DATATYPE") & "-" & dr("REPORTNAME").ToString, paramData("sFilter"), paramData("sFilter").ToString) & "</a></li>")
+                            sb_HTML.AppendLine("<li><a href=""javascript:InsertForm('" & ScriptText(dr("REPORTNAME")) & "','" & IIf(IsDBNull(dr("FORMID")) = True, "", dr("FORMID")) & "');"">" & HighlightFilter(dr("DATATYPE") & "-" & dr("REPORTNAME").ToString, paramData("sFilter"), paramData("sFilter")) & "</a></li>")
                         Next
                         sb_HTML.AppendLine("</Ul>")
                     Else

@@ -10,7 +10,6 @@ Imports System.IO
 Imports System.Data
 Imports System.Environment
 Imports System.Math
-Imports System.Object
 Imports System.Web.Services
 Imports System.Configuration.ConfigurationSettings
 Imports CKEditor.NET
@@ -187,8 +186,8 @@ Partial Public Class Radiology_ResultEntryForm
                         .BmcSlno = HidBmcSlno.Value
                         .Saved = CType(RptMedication.Items(mCou).FindControl("hidSaved"), HtmlInputHidden).Value = 1
                         .Removed = CType(RptMedication.Items(mCou).FindControl("hidRemoved"), HtmlInputHidden).Value = 1
-                        DirectCast(oMed, DTO).UserCode = Session("UserCode")
-                        DirectCast(oMed, DTO).MultiHospitalCode = Session("HoCode")
+                        .UserCode = Session("UserCode")
+                        .MultiHospitalCode = Session("HoCode")
                         If .Saved = True Then
                             .Slno = Val(CType(RptMedication.Items(mCou).FindControl("hidrmnslno"), HtmlInputHidden).Value.Trim)
                         End If

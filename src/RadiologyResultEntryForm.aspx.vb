@@ -6,7 +6,6 @@ Imports System.Web.UI
 Imports System.Web.UI.WebControls
 Imports System.Web.Script.Serialization
 Imports System.Collections.Generic
-Imports System.Collections.Generic.List(Of System.Object)
 Imports Cylaza.Mediware.CAS.Domain
 Imports Cylaza.Mediware.CAS.Core
 Imports System.Web.HttpContext
