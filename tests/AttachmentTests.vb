@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Net.Http
 Imports OpenQA.Selenium
 
-''' <summary>Job 14: images attached through FTP, listed with their links, and deleted.</summary>
+''' <summary>Images attached through FTP, listed with their links, and deleted.</summary>
 Public Class AttachmentTests
     Const StudyA As String = "PdCode=RD001&BmcSlno=B1001&bmcCnt=1&PtNo=PT0001"
     Private ReadOnly site As New Site()
@@ -56,7 +56,7 @@ Public Class AttachmentTests
         Assert.Equal("Success", Upload("PT0002", "B1003"))
         Dim page = site.Open("PdCode=RD001&BmcSlno=B1003&bmcCnt=1&PtNo=PT0002")
         Dim link = page.Rows("rptAttachmants", "hidPath").Single()
-        Assert.StartsWith("http://127.0.0.1:8080/ftp/PatientDocs/PT0002/RadiologyImages/", link)
+        Assert.StartsWith(Site.Root & "ftp/PatientDocs/PT0002/RadiologyImages/", link)
         Assert.Equal(200, Status(link))
     End Sub
 

@@ -1,7 +1,7 @@
 Imports System.Text.RegularExpressions
 Imports OpenQA.Selenium
 
-''' <summary>Jobs 11, 12 and 13: assigned radiologists, previous results and the edit history.</summary>
+''' <summary>Assigned radiologists, previous results and the edit history.</summary>
 Public Class HistoryTests
     Private ReadOnly site As New Site()
 

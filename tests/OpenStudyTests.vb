@@ -1,4 +1,4 @@
-''' <summary>Jobs 1 and 2: opening a study, with and without a saved result, and the ways opening it is refused.</summary>
+''' <summary>Opening a study, with and without a saved result, and the ways opening it is refused.</summary>
 Public Class OpenStudyTests
     Const StudyA As String = "PdCode=RD001&BmcSlno=B1001&bmcCnt=1&PtNo=PT0001"
 
@@ -69,7 +69,7 @@ Public Class OpenStudyTests
     <Fact>
     Public Sub WithoutASessionTheSessionAlertLinksToLogin()
         Dim page = New Site(user:=Nothing).Open(StudyA)
-        Assert.Contains("ShowSessionAlert('<a target=""_blank"" href=""http://127.0.0.1:8080/", page.Html)
+        Assert.Contains("ShowSessionAlert('<a target=""_blank"" href=""" & Site.Root, page.Html)
         Assert.Contains("/Login.aspx?Logout=1&Type=1", page.Html)
         Assert.Equal("", page.Text("DivPtNo"))
     End Sub

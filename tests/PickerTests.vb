@@ -1,6 +1,6 @@
 Imports System.Text.Json
 
-''' <summary>Jobs 3 and 4: the lists that LoadAjax gives while typing, and loading a report template.</summary>
+''' <summary>The lists that LoadAjax gives while typing, and loading a report template.</summary>
 Public Class PickerTests
     Const StudyA As String = "PdCode=RD001&BmcSlno=B1001&bmcCnt=1&PtNo=PT0001"
 

@@ -1,6 +1,6 @@
 Imports System.Text.RegularExpressions
 
-''' <summary>Job 15: preview and print of the saved result.</summary>
+''' <summary>Preview and print of the saved result.</summary>
 Public Class PreviewTests
     Public Sub New()
         Db.Reset()

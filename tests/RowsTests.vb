@@ -1,4 +1,4 @@
-''' <summary>Jobs 5, 6 and 7: contrast agent, film and medicine rows, through the page's postbacks.</summary>
+''' <summary>Contrast agent, film and medicine rows, through the page's postbacks.</summary>
 Public Class RowsTests
     Const StudyA As String = "PdCode=RD001&BmcSlno=B1001&bmcCnt=1&PtNo=PT0001"
     Const StudyB As String = "PdCode=RD002&BmcSlno=B1002&bmcCnt=1&PtNo=PT0001&ScanNo=1"

@@ -1,4 +1,4 @@
-''' <summary>Jobs 8, 9 and 10: saving the result, autosave and the lock check.</summary>
+''' <summary>Saving the result, autosave and the lock check.</summary>
 Public Class SaveTests
     Const StudyA As String = "PdCode=RD001&BmcSlno=B1001&bmcCnt=1&PtNo=PT0001"
     Const StudyB As String = "PdCode=RD002&BmcSlno=B1002&bmcCnt=1&PtNo=PT0001&ScanNo=1"
