@@ -26,15 +26,13 @@ Partial Public Class Radiology_ResultEntryForm
         Dim objLabBLL As New LabResultBLL
         Dim dtDocs As New DataTable
         Dim strFilter As String = ""
-        Dim sFinalData As String
         Dim sb_HTML As New StringBuilder
         Try
             If Len(HttpContext.Current.Session("UserCode")) <= 0 Then
                 sb_HTML.AppendLine("<Ul>")
                 sb_HTML.AppendLine("<li><a><span style='color:red'>Session Expired</span></a><li>")
                 sb_HTML.AppendLine("</Ul>")
-                sFinalData = sb_HTML.ToString()
-                Return sFinalData
+                Return sb_HTML.ToString()
             End If
             Select Case paramData("Type")
                 Case "FormName"
@@ -98,8 +96,7 @@ Partial Public Class Radiology_ResultEntryForm
                         sb_HTML.AppendLine("<Ul>")
                         sb_HTML.AppendLine("<li><a><span style='color:red'>No Data Found</span></a><li>")
                         sb_HTML.AppendLine("</Ul>")
-                        sFinalData = sb_HTML.ToString()
-                        Return sFinalData
+                        Return sb_HTML.ToString()
                     End If
 
                     If resultsFilteredByTypeAndCode.Rows.Count > 0 Then
@@ -222,8 +219,7 @@ Partial Public Class Radiology_ResultEntryForm
                     End If
 
             End Select
-            sFinalData = sb_HTML.ToString()
-            Return sFinalData
+            Return sb_HTML.ToString()
         Catch ex As Exception
             Dim generr_fun As New GenFunction
             generr_fun.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
